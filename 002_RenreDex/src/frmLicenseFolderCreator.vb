@@ -126,7 +126,7 @@ Public Class frmLicenseFolderCreator
         ' An empty path returns False without touching the file system. This also guards the
         ' Substring call below, which would fail on length zero.
         If folderPath <> "" Then
-            If folderPath.Substring(folderPath.Length - 1) = "\" Then
+            If folderPath.Substring(folderPath.Length - 1) = Path.DirectorySeparatorChar Then
                 'Remove trailing slash if passed.
                 folderPath = folderPath.Substring(0, folderPath.Length - 1)
             End If
@@ -143,11 +143,11 @@ Public Class frmLicenseFolderCreator
                 errorMessage = "Exception during Directory.Exists: " & ex.Message
             End Try
             If result = False AndAlso createIfNotFound Then
-                ' The parent keeps its trailing backslash, which the recursive call strips:
+                ' The parent keeps its trailing separator, which the recursive call strips:
                 ' "C:\ProgramData\GallaVan\Licenses" checks "C:\ProgramData\GallaVan\". A path with no
-                ' backslash gives LastIndexOf -1, so the parent is "" and the recursion stops with
+                ' separator gives LastIndexOf -1, so the parent is "" and the recursion stops with
                 ' False.
-                If parentPath = "" Then parentPath = folderPath.Substring(0, folderPath.LastIndexOf("\") + 1)
+                If parentPath = "" Then parentPath = folderPath.Substring(0, folderPath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
                 If FileSystem_FolderExists(parentPath, True) Then
                     Try
                         Directory.CreateDirectory(folderPath)
