@@ -296,5 +296,7 @@ namespace CaldeNex
         public virtual extern string getFlashRun([MarshalAs(UnmanagedType.BStr)] string Component);
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(120)]
         public virtual extern bool programExpired();
+        public virtual extern event IEventNotifySink_RunCompleteEventHandler RunComplete;
+        public virtual extern event IEventNotifySink_SimulationStatusEventHandler SimulationStatus;
     }
 }
