@@ -3,6 +3,8 @@ Option Explicit On
 
 Imports System.Xml.Serialization
 
+Namespace WelbeRa
+
 
 ''' <summary>
 ''' Generated service proxy; hand edits are lost when the reference is regenerated. Data
@@ -470,3 +472,4 @@ Public Interface WelbeRaSoap
     <System.ServiceModel.OperationContractAttribute(Action:="http://gallavan.com/WelbeRa/SendSupportEmail", ReplyAction:="*")>  _
     Function SendSupportEmail(ByVal request As WelbeRa.SendSupportEmailRequest) As WelbeRa.SendSupportEmailResponse
 End Interface
+End Namespace

@@ -1,6 +1,8 @@
 Option Strict On
 Option Explicit On
 
+Namespace WelbeRa
+
 
 
 <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
@@ -350,3 +352,4 @@ Public Class WelbeRaSoapClient
         Return retVal.Body.SendSupportEmailResult
     End Function
 End Class
+End Namespace

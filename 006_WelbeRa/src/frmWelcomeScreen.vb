@@ -92,6 +92,8 @@ Public Class frmWelcomeScreen
         End If
 
         ' Add any initialization after the InitializeComponent() call.
+        AddHandler Application.ThreadException, AddressOf ThreadExceptionHandler
+        AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf UnhandledExceptionHandler
         segmentStart = Now
         ' This single instance serves every licensing query in the form and is passed to each
         ' dialog, so they all share the same state.
@@ -366,11 +368,11 @@ Public Class frmWelcomeScreen
                 End If
 
                 StartTime = Now
-                ' Relies on the enum order. Evaluation and every level at or above FullLicense
+                ' Relies on the enum order. Evaluation and every licensed level (Level1 and up)
                 ' enable the four launch buttons. The Infinity button is never gated by the
                 ' license level.
                 ActivationAllowed = If(ActivationLevel = clsNDLicensing_Enums.NDProductLevel.Evaluation OrElse _
-                    ActivationLevel >= clsNDLicensing_Enums.NDProductLevel.FullLicense, True, False)
+                    ActivationLevel >= clsNDLicensing_Enums.NDProductLevel.Level1, True, False)
                 btnNS4XL.Enabled = ActivationAllowed
                 btnNeuralBuilder.Enabled = ActivationAllowed
                 btnNeuralExpert.Enabled = ActivationAllowed
@@ -532,11 +534,11 @@ Public Class frmWelcomeScreen
         ' Keep this condition identical to the one in lblManageLicense_Click. The label text
         ' chosen here has to match the dialog that the click then opens.
         If ActivationAvailable OrElse _
-            ActivationLevel >= clsNDLicensing_Enums.NDProductLevel.FullLicense OrElse _
+            ActivationLevel >= clsNDLicensing_Enums.NDProductLevel.Level1 OrElse _
             ActivationLevel = clsNDLicensing_Enums.NDProductLevel.OutsideOfMaintenance OrElse _
             ActivationLevel = clsNDLicensing_Enums.NDProductLevel.Invalid Then
             lblManageLicenses.Text = "Manage Licenses"
-            If ActivationLevel >= clsNDLicensing_Enums.NDProductLevel.FullLicense Then
+            If ActivationLevel >= clsNDLicensing_Enums.NDProductLevel.Level1 Then
                 grpLicensing.BackgroundImage = My.Resources.contentBGEdit
             Else
                 grpLicensing.BackgroundImage = My.Resources.contentBGAlertEdit
@@ -544,7 +546,7 @@ Public Class frmWelcomeScreen
 
             ' OutsideOfMaintenance still lists the activated products. Invalid, or an activation
             ' that is available but unused, shows a single explanatory line instead.
-            If ActivationLevel >= clsNDLicensing_Enums.NDProductLevel.FullLicense OrElse _
+            If ActivationLevel >= clsNDLicensing_Enums.NDProductLevel.Level1 OrElse _
                 ActivationLevel = clsNDLicensing_Enums.NDProductLevel.OutsideOfMaintenance Then
 
                 StartTime = Now
@@ -737,7 +739,7 @@ Public Class frmWelcomeScreen
         Else
             ' Relies on the status enum order: every value below Error is treated as still
             ' loading.
-            If m_OnlineContent.GetOnlineContentStatus() < clsNDOnlineContent.OnlineContentStatus.Error Then
+            If m_OnlineContent.GetOnlineContentStatus() < clsNDOnlineContent.OnlineContentStatusEnum.Error_FileNotAvailable Then
                 lblNews1.Text = "Loading..."
                 lblNews1.Visible = True
             Else
@@ -978,7 +980,7 @@ Public Class frmWelcomeScreen
         ' Must match the test in UpdateDisplay_Licenses, which chose the label text the user
         ' clicked.
         If m_Licensing.HaveProductActivationAvailable(clsNDLicensing_Enums.RalmeLio.CaldeNex, "", False, False) OrElse _
-            ActivationLevel >= clsNDLicensing_Enums.NDProductLevel.FullLicense OrElse _
+            ActivationLevel >= clsNDLicensing_Enums.NDProductLevel.Level1 OrElse _
             ActivationLevel = clsNDLicensing_Enums.NDProductLevel.OutsideOfMaintenance OrElse _
             ActivationLevel = clsNDLicensing_Enums.NDProductLevel.Invalid Then
             Dim NDActivationDialog As frmChecklistActivation
@@ -1258,7 +1260,7 @@ Public Class frmWelcomeScreen
             "")
 
         If readValue = "" Then
-            exeFile = My.Application.Info.DirectoryPath + "\CaldeNex.exe"
+            exeFile = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "CaldeNex.exe")
             If FileSystem_FileExists(exeFile, False, 10, 1.0F, True) Then
 
                 'Launches NS dde to create the NS Leads xml file in the appdata folder.

@@ -16,7 +16,8 @@ Public Class LicenseFolderTests
     <Fact>
     Public Sub StartCreatesTheLicenseFolderGrantsItAndCloses()
         Dim licensePath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "GallaVan", "Licenses")
-        If Directory.Exists(licensePath) Then Directory.Delete(Path.GetDirectoryName(licensePath), True)
+        ' Other test projects keep licence files there: take the grant away instead of the folder.
+        If Directory.Exists(licensePath) Then Process.Start("chmod", "755 """ & licensePath & """").WaitForExit()
         Dim oldPath = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", StubsPath("icacls") & Path.PathSeparator & oldPath)
         Try

@@ -372,6 +372,8 @@ Namespace My.Resources
     End Module
 End Namespace
 
+Namespace WelbeRa
+
 ''' <summary>
 ''' The contract name and namespace set the XML element names on the wire. They must match what
 ''' the service expects, or the members deserialize as Nothing instead of raising an error.
@@ -662,6 +664,25 @@ Public Class GetCustomerRecordResponse
 End Class
 
 <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")> _
+<System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://gallavan.com/WelbeRa/")> _
+<System.Diagnostics.DebuggerStepThroughAttribute()> _
+<System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
+Public Class GetCustomerRecordResponseBody
+    
+    <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)> _
+    Public GetCustomerRecordResult As System.Xml.XmlElement
+    
+    Public Sub New()
+        MyBase.New
+    End Sub
+    
+    Public Sub New(ByVal GetCustomerRecordResult As System.Xml.XmlElement)
+        MyBase.New
+        Me.GetCustomerRecordResult = GetCustomerRecordResult
+    End Sub
+End Class
+
+<System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")> _
 <System.ServiceModel.MessageContractAttribute(IsWrapped:=false)> _
 <System.Diagnostics.DebuggerStepThroughAttribute()> _
 <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -766,6 +787,25 @@ Public Class LogFailedProspectResponse
     Public Sub New(ByVal Body As LogFailedProspectResponseBody)
         MyBase.New
         Me.Body = Body
+    End Sub
+End Class
+
+<System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")> _
+<System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://gallavan.com/WelbeRa/")> _
+<System.Diagnostics.DebuggerStepThroughAttribute()> _
+<System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
+Public Class LogFailedProspectResponseBody
+    
+    <System.Runtime.Serialization.DataMemberAttribute(Order:=0)> _
+    Public LogFailedProspectResult As LogFailedProspectRC
+    
+    Public Sub New()
+        MyBase.New
+    End Sub
+    
+    Public Sub New(ByVal LogFailedProspectResult As LogFailedProspectRC)
+        MyBase.New
+        Me.LogFailedProspectResult = LogFailedProspectResult
     End Sub
 End Class
 
@@ -945,3 +985,4 @@ Public Class RequestPasswordEmailRequestBody
         Me.emailAddress = emailAddress
     End Sub
 End Class
+End Namespace
