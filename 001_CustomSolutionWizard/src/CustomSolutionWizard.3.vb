@@ -315,7 +315,7 @@ Partial Public Class CustomSolutionWizard
         End If
     End Sub
 
-    Sub setupChooseBreadboardTypeForm()
+    Sub setupChooseBreadboardTypeForm() Handles BreadboardTabPage.Enter
         ' Back and Finish are disabled here. Nothing in this routine enables them again.
         BackButton.Enabled = False
         FinishButton.Enabled = False

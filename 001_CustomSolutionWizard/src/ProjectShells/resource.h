@@ -1,0 +1,2 @@
+// Resource identifiers of VCPPShell.rc.
+#define IDI_VCPPSHELL 101
