@@ -209,7 +209,7 @@ Partial Public Class CustomSolutionWizard
         Dim tmpLong As Long
 
         tmpStr = System.Environment.SystemDirectory()
-        If tmpStr = "" Then tmpStr = Environ("SystemRoot")
+        If tmpStr = "" Then tmpStr = Environ("SystemRoot") & ""
         tmpLong = tmpStr.Length
         If tmpLong > 0 Then
             returnedSystemPath = tmpStr

@@ -17,4 +17,4 @@ stubs=$(dirname "$root")
 hklm="${MONO_REGISTRY_PATH:-/etc/mono/registry}/LocalMachine/software"
 mkdir -p "$hklm/microsoft/office/16.0/excel/installroot" "$hklm/gallavan, inc./caldenex for matlab/4.0"
 printf '<values>\n<value name="Path"\ntype="string">%s</value>\n</values>\n' "$stubs/Excel\\Office16\\" > "$hklm/microsoft/office/16.0/excel/installroot/values.xml"
-printf '<values>\n<value name="MATLAB8PLUSEXEPATH"\ntype="string">%s</value>\n</values>\n' "$stubs/MATLAB\\bin\\matlab.exe" > "$hklm/gallavan, inc./caldenex for matlab/4.0/values.xml"
+printf '<values>\n<value name="MATLAB8PLUSEXEPATH"\ntype="string">%s</value>\n</values>\n' "$stubs/MATLAB\\matlab.exe" > "$hklm/gallavan, inc./caldenex for matlab/4.0/values.xml"

@@ -50,6 +50,7 @@ Public Class ProjectShellTests
         answer.Start()
         Dim form As New Wizard()
         form.Show()
+        Find(Of RadioButton)(form, "OpenExistingBreadboardRadio").Checked = True
         form.BBPathName = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Samples", sample & ".nsb")
         form.BBName = sample & ".nsb"
         Find(Of Button)(form, "NextButton").PerformClick()

@@ -14,8 +14,9 @@ NSNetwork::NSNetwork(const char *dllPathName) : dll(LoadLibraryA(dllPathName)), 
 
 NSNetwork::~NSNetwork()
 {
-	if (aNN != NULL)
-		((NetworkCall)function("destroyNetwork"))(aNN);
+	FARPROC f = function("destroyNetwork");
+	if (aNN != NULL && f != NULL)
+		((NetworkCall)f)(aNN);
 	if (dll != NULL)
 		FreeLibrary(dll);
 }
