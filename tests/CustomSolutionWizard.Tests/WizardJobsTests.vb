@@ -144,11 +144,15 @@ Public Class WizardJobsTests
 
     <Fact>
     Public Sub BreadboardTab_UsesTheActiveBreadboardOfTheRunningHost()
-        host = Run("mono", """" & Stubs("CaldeNex/bin/Debug/net48/CaldeNex.exe") & """ """ & Sample("Learning") & """")
+        ' Started through a shell as a user starts it, and looked up only once it has gone on as
+        ' CaldeNex: Mono keeps the name that a process had when this process first saw it.
+        Dim starter As Process = Process.Start(New ProcessStartInfo("sh", "-c ""mono '" & Stubs("CaldeNex/bin/Debug/net48/CaldeNex.exe") & "' '" & Sample("Learning") & "' >/dev/null 2>&1 & echo $!""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim hostId As Integer = CInt(starter.StandardOutput.ReadLine())
         Dim deadline As Date = Now.AddSeconds(60)
         While Not File.Exists(HostApplication.StateFile) AndAlso Now < deadline
             Threading.Thread.Sleep(200)
         End While
+        host = Process.GetProcessById(hostId)
         Dim form As Wizard = Start()
         Assert.True(Find(Of RadioButton)(form, "UseActiveBreadboardRadio").Checked)
         Assert.False(Find(Of Button)(form, "ChooseBreadboardFileButton").Enabled)
