@@ -52,7 +52,7 @@ Friend Class frmRegistration
 
     ''' <summary>
     ''' Marks the required fields, a valid email address and a last name, and returns whether both
-    ''' are filled in.
+    ''' are filled in. The way to the password is offered while the address is one already confirmed.
     ''' </summary>
     Private Function UpdateRequiredFields() As Boolean
 
@@ -61,12 +61,13 @@ Friend Class frmRegistration
 
         picEmail.Image = If(emailValid, My.Resources.ValidCheckMark, My.Resources.InvalidMark)
         picLastName.Image = If(lastNameValid, My.Resources.ValidCheckMark, My.Resources.InvalidMark)
+        lblAlreadyRegistered.Visible = m_Licensing.HaveConfirmedEmailAddress() AndAlso txtEmail.Text.Trim() = m_RegistrationInformation.Email
 
         Return emailValid AndAlso lastNameValid
 
     End Function
 
-    Private Sub txtEmail_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEmail.TextChanged, txtLastName.TextChanged
+    Private Sub RequiredField_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEmail.TextChanged, txtLastName.TextChanged
         UpdateRequiredFields()
     End Sub
 
@@ -110,10 +111,7 @@ Friend Class frmRegistration
 
     Private Sub lblAlreadyRegistered_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAlreadyRegistered.Click
 
-        ' The password dialog follows and shows the address typed here.
-        If IsValidEmailAddress(txtEmail.Text.Trim()) Then
-            m_Licensing.SetEmailAddress(txtEmail.Text.Trim())
-        End If
+        ' The password dialog follows with the confirmed address.
         m_DisplayPasswordDialogOnExit = True
         Close()
 

@@ -832,7 +832,7 @@ Public Class frmWelcomeScreen
         Dim ExcelAppPath As String
         Dim ExecProgramID As Integer
 
-        ExcelAppPath = My.Application.Info.DirectoryPath + "\Excel\NSForExcel.exe"
+        ExcelAppPath = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "Excel", "NSForExcel.exe")
 
         If FileSystem_FileExists(ExcelAppPath, False, 10, 1.0F, True) Then
             ' Shell returns at once because Wait is False. The launcher closes only when the file
@@ -895,7 +895,7 @@ Public Class frmWelcomeScreen
         Dim NSExecProgramID As Integer
 
 
-        NSAppPath = My.Application.Info.DirectoryPath + "\CaldeNex.exe"
+        NSAppPath = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "CaldeNex.exe")
 
         If FileSystem_FileExists(NSAppPath, False, 10, 1.0F, True) Then
             NSExecProgramID = Shell(NSAppPath, AppWinStyle.NormalFocus, False, -1)

@@ -12,6 +12,7 @@ Public Class LauncherState
     Private Shared ReadOnly Keys() As String = {"SOFTWARE\GallaVan, Inc.\Software", "SOFTWARE\GallaVan, Inc.\UserOptions"}
     Private ReadOnly m_Values As New Dictionary(Of String, Dictionary(Of String, Object))
     Private ReadOnly m_Backup As String = Path.Combine(Path.GetTempPath(), "welbera-tests-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_Cancel As New Windows.Forms.Timer With {.Interval = 100}
 
     Public Shared ReadOnly Property LicenseFolder As String
         Get
@@ -19,7 +20,13 @@ Public Class LauncherState
         End Get
     End Property
 
-    Public Sub New()
+    ''' <param name="cancelRegistrationPrompt">Cancels the registration form that the launcher
+    ''' opens by itself for a new user, as that user would, for tests that don't answer it.</param>
+    Public Sub New(Optional cancelRegistrationPrompt As Boolean = False)
+        If cancelRegistrationPrompt Then
+            AddHandler m_Cancel.Tick, Sub() Windows.Forms.Application.OpenForms.OfType(Of frmRegistration)().FirstOrDefault(Function(f) f.Visible)?.Close()
+            m_Cancel.Start()
+        End If
         For Each name In Keys
             Using key = Registry.CurrentUser.OpenSubKey(name)
                 If key IsNot Nothing Then
@@ -45,6 +52,7 @@ Public Class LauncherState
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        m_Cancel.Dispose()
         For Each name In Keys
             Registry.CurrentUser.DeleteSubKeyTree(name, False)
             If m_Values.ContainsKey(name) Then

@@ -10,7 +10,7 @@ Public Class WelcomeScreenTests
 
     <Fact>
     Public Sub StartShowsAnUnregisteredProductWithTheLaunchTilesDisabledAndCloses()
-        Using New LauncherState()
+        Using New LauncherState(True)
             Dim form As New frmWelcomeScreen()
             form.Show()
             ' The first refresh runs on the first tick of the form's timer after Load.
