@@ -580,18 +580,7 @@ Partial Public Class CustomSolutionWizard
                                          New String() {"OutputNormMax", "double", "m_fOutputNormMax"},
                                          New String() {"NormalizeInputByChannel", "bool", "m_bNormalizeInputByChannel"},
                                          New String() {"NormalizeOutputByChannel", "bool", "m_bNormalizeOutputByChannel"}}
-            sw.WriteLine("int NSRecallNetwork::set" & setting(0) & "(" & setting(1) & " newVal)")
-            sw.WriteLine("{")
-            sw.WriteLine("	" & setting(2) & " = newVal;")
-            sw.WriteLine("	return 0;")
-            sw.WriteLine("}")
-            sw.WriteLine("")
-            sw.WriteLine("int NSRecallNetwork::get" & setting(0) & "(" & setting(1) & " &val)")
-            sw.WriteLine("{")
-            sw.WriteLine("	val = " & setting(2) & ";")
-            sw.WriteLine("	return 0;")
-            sw.WriteLine("}")
-            sw.WriteLine("")
+            writeSetGetBodies(sw, "NSRecallNetwork", setting(0), setting(1), setting(2), "")
         Next
         ' Without normalization the data reach the network unscaled.
         For Each side As String In {"Input", "Output"}
@@ -931,18 +920,7 @@ Partial Public Class CustomSolutionWizard
                                          New String() {"CrossValidationEnabled", "bool", "m_bCrossValidationEnabled"},
                                          New String() {"UseMultiCPU", "bool", "m_bUseMultiCPU"},
                                          New String() {"GPUDoublePrecision", "bool", "m_bGPUDoublePrecision"}}
-            sw.WriteLine("int NSLearningNetwork::set" & setting(0) & "(" & setting(1) & " newVal)")
-            sw.WriteLine("{")
-            sw.WriteLine("	" & setting(2) & " = newVal;")
-            sw.WriteLine("	return 0;")
-            sw.WriteLine("}")
-            sw.WriteLine("")
-            sw.WriteLine("int NSLearningNetwork::get" & setting(0) & "(" & setting(1) & " &val)")
-            sw.WriteLine("{")
-            sw.WriteLine("	val = " & setting(2) & ";")
-            sw.WriteLine("	return 0;")
-            sw.WriteLine("}")
-            sw.WriteLine("")
+            writeSetGetBodies(sw, "NSLearningNetwork", setting(0), setting(1), setting(2), "")
         Next
         ' Only the devices named in the map are used; no device is found by itself.
         sw.WriteLine("int NSLearningNetwork::setGPUDeviceMap(int nDevices, int device1, int device2, int device3, int device4)")
@@ -1057,11 +1035,11 @@ Partial Public Class CustomSolutionWizard
         For Each setting As String() In {New String() {"RegularizationEnabled", "bool", "m_bRegularizationEnabled"},
                                          New String() {"OptimizeRegularization", "bool", "m_bOptimizeRegularization"},
                                          New String() {"RegularizationAlpha", "double", "m_dRegularizationAlpha"}}
-            writeSetGetBodies(sw, setting(0), setting(1), setting(2), "")
+            writeSetGetBodies(sw, "NSNetwork", setting(0), setting(1), setting(2), "")
         Next
-        writeSetGetBodies(sw, "UpdateMethod", "int", "m_iUpdateMethod", "newVal < 0 || newVal > 2")
-        writeSetGetBodies(sw, "CustomExemplarsPerUpdate", "int", "m_iCustomExemplarsPerUpdate", "newVal < 1")
-        writeSetGetBodies(sw, "SamplesPerExemplar", "int", "m_iSamplesPerExemplar", "newVal < 1 || !m_bDynamicNetwork")
+        writeSetGetBodies(sw, "NSNetwork", "UpdateMethod", "int", "m_iUpdateMethod", "newVal < 0 || newVal > 2")
+        writeSetGetBodies(sw, "NSNetwork", "CustomExemplarsPerUpdate", "int", "m_iCustomExemplarsPerUpdate", "newVal < 1")
+        writeSetGetBodies(sw, "NSNetwork", "SamplesPerExemplar", "int", "m_iSamplesPerExemplar", "newVal < 1 || !m_bDynamicNetwork")
         For Each counter As String() In {New String() {"getNumberOfHiddenLayers", "m_iNumberOfHiddenLayers"},
                                          New String() {"getNumberOfStepSizes", "m_iNumberOfStepSizes"},
                                          New String() {"getNumberOfMomentums", "m_iNumberOfMomentums"},
@@ -1327,8 +1305,8 @@ Partial Public Class CustomSolutionWizard
         Return "m_iHiddenLayerTransferFunction[" & layer & "]"
     End Function
 
-    Private Sub writeSetGetBodies(ByVal sw As StreamWriter, ByVal name As String, ByVal type As String, ByVal member As String, ByVal invalid As String)
-        sw.WriteLine("int NSNetwork::set" & name & "(" & type & " newVal)")
+    Private Sub writeSetGetBodies(ByVal sw As StreamWriter, ByVal className As String, ByVal name As String, ByVal type As String, ByVal member As String, ByVal invalid As String)
+        sw.WriteLine("int " & className & "::set" & name & "(" & type & " newVal)")
         sw.WriteLine("{")
         If invalid <> "" Then
             sw.WriteLine("	if (" & invalid & ")")
@@ -1338,7 +1316,7 @@ Partial Public Class CustomSolutionWizard
         sw.WriteLine("	return 0;")
         sw.WriteLine("}")
         sw.WriteLine("")
-        sw.WriteLine("int NSNetwork::get" & name & "(" & type & " &val)")
+        sw.WriteLine("int " & className & "::get" & name & "(" & type & " &val)")
         sw.WriteLine("{")
         sw.WriteLine("	val = " & member & ";")
         sw.WriteLine("	return 0;")
