@@ -915,9 +915,9 @@ Public Class frmWelcomeScreen
         End If
 
         NSWebsite = URL_HELP
-        ' Process.Start with a URL opens it in the default browser. URL_HELP and URL_TUTORIALS
+        ' FileSystem_DisplayURLInBrowser opens it in the default browser. URL_HELP and URL_TUTORIALS
         ' hold the same address.
-        System.Diagnostics.Process.Start(NSWebsite)
+        FileSystem_DisplayURLInBrowser(NSWebsite, True)
 
     End Sub
 
@@ -930,7 +930,7 @@ Public Class frmWelcomeScreen
         End If
 
         NSWebsite = URL_TUTORIALS
-        System.Diagnostics.Process.Start(NSWebsite)
+        FileSystem_DisplayURLInBrowser(NSWebsite, True)
     End Sub
 
     Private Sub lblTechSupport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblTechSupport.Click
@@ -942,7 +942,7 @@ Public Class frmWelcomeScreen
         End If
 
         NSWebsite = URL_SUPPORT
-        System.Diagnostics.Process.Start(NSWebsite)
+        FileSystem_DisplayURLInBrowser(NSWebsite, True)
     End Sub
 
     Private Sub lblUtilities_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblUtilities.Click

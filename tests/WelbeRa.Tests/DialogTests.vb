@@ -1,4 +1,5 @@
 Imports System.Drawing
+Imports System.IO
 Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms
@@ -196,6 +197,35 @@ Public Class DialogTests
                         form.btnClose.PerformClick()
                     End Sub))
             Assert.False(welcome.btnCaldeNex.Enabled)
+            welcome.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Utilities switches the accelerator through its helper in Utilities\ beside the launcher;
+    ''' with the helper gone it says that the program could not be executed.
+    ''' </summary>
+    <Fact>
+    Public Sub UtilitiesSwitchTheAcceleratorThroughTheirHelper()
+        Dim helper = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Utilities", "CopyGPUDLL")
+        Using New LauncherState(True)
+            Dim welcome As New frmWelcomeScreen()
+            welcome.Show()
+            WaitFor(Function() welcome.lblManageRegistration.Text = "Register for Free Trial")
+            Try
+                Answer(Sub() Click(welcome.lblUtilities),
+                    Dialog(Of frmUtilities)(Sub(form) Click(form.lblSwAcclCUDA)),
+                    Message("Copy Successful"),
+                    Dialog(Of frmUtilities)(
+                        Sub(form)
+                            File.Move(helper, helper & ".away")
+                            Click(form.lblSwAcclOpenCL)
+                        End Sub),
+                    Message("Copy Failed"),
+                    Dialog(Of frmUtilities)(Sub(form) form.btnClose.PerformClick()))
+            Finally
+                If File.Exists(helper & ".away") Then File.Move(helper & ".away", helper)
+            End Try
             welcome.Close()
         End Using
     End Sub

@@ -118,4 +118,16 @@ Public Class LaunchTests
         End Using
     End Sub
 
+    ''' <summary>Help, Online Tutorials and Technical Support open their pages in the browser.</summary>
+    <Fact>
+    Public Sub TechnicalSupportOpensItsPageInTheBrowser()
+        Using New LauncherState(True)
+            StartBrowserLog()
+            Dim form = Started()
+            Click(form, "lblTechSupport")
+            Assert.Equal({frmWelcomeScreen.URL_SUPPORT}, OpenedAddresses())
+            form.Close()
+        End Using
+    End Sub
+
 End Class
