@@ -15,40 +15,33 @@ Partial Public Class CustomSolutionWizard
     Public g_ProcessorType As String = "x64"
 
     Public Function getMomentumArrayOrderedByPosition(ByRef BB As Object)
-        BB.selectkind("Momentum", False)
-        Dim SelArray As Object = BB.getSelection
-        Dim returnArray As Object
-        ' An empty selection returns Nothing, as in the other ordered-array functions.
-        If UBound(SelArray) >= 0 Then
-            Dim MomentumArray As Object = getComponentArrayOrderedByPosition(BB, SelArray)
-            Dim stringArray(UBound(MomentumArray)) As String
-            Dim N As Integer
-            For N = 0 To UBound(MomentumArray)
-                stringArray(N) = MomentumArray(N, LBound(MomentumArray, 2))
-            Next N
-            returnArray = stringArray
-        Else
-            returnArray = Nothing
-        End If
-        getMomentumArrayOrderedByPosition = returnArray
+        getMomentumArrayOrderedByPosition = getKindArrayOrderedByPosition(BB, "Momentum")
     End Function
 
     Public Function getTDNNAxonArrayOrderedByPosition(ByRef BB As Object)
-        BB.selectkind("TDNNAxon", False)
+        getTDNNAxonArrayOrderedByPosition = getKindArrayOrderedByPosition(BB, "TDNNAxon")
+    End Function
+
+    ''' <summary>
+    ''' The names of the components of one kind, ordered by position as in
+    ''' getStepSizeComponentArrayOrderedByPosition; Nothing when there are none.
+    ''' </summary>
+    Private Function getKindArrayOrderedByPosition(ByRef BB As Object, ByVal kindName As String)
+        BB.selectkind(kindName, False)
         Dim SelArray As Object = BB.getSelection
         Dim returnArray As Object
         If UBound(SelArray) >= 0 Then
-            Dim TDNNArray As Object = getComponentArrayOrderedByPosition(BB, SelArray)
-            Dim stringArray(UBound(TDNNArray)) As String
+            Dim KindArray As Object = getComponentArrayOrderedByPosition(BB, SelArray)
+            Dim stringArray(UBound(KindArray)) As String
             Dim N As Integer
-            For N = 0 To UBound(TDNNArray)
-                stringArray(N) = TDNNArray(N, LBound(TDNNArray, 2))
+            For N = 0 To UBound(KindArray)
+                stringArray(N) = KindArray(N, LBound(KindArray, 2))
             Next N
             returnArray = stringArray
         Else
             returnArray = Nothing
         End If
-        getTDNNAxonArrayOrderedByPosition = returnArray
+        getKindArrayOrderedByPosition = returnArray
     End Function
 
     ''' <summary>
