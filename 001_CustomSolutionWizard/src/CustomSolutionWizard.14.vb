@@ -964,9 +964,9 @@ Partial Public Class CustomSolutionWizard
             GoTo errhand
         End If
         If MSVCVersion >= 14 Then
-            BatFilePath = g_ProjectLocationPath + "\MSBuild.exe """ + g_ProjectLocationPath + "\Win32Project1.sln"""
+            BatFilePath = """" + g_ProjectLocationPath + "\MSBuild.exe"" """ + g_ProjectLocationPath + "\Win32Project1.sln"""
         Else
-            BatFilePath = g_ProjectLocationPath + "\build.bat"
+            BatFilePath = """" + g_ProjectLocationPath + "\build.bat"""
         End If
         If BatFilePath = "" Then
             ' After this message execution continues into errhand, so the result is False and the
@@ -992,7 +992,7 @@ Partial Public Class CustomSolutionWizard
                 If Not g_TestMode And Not g_DebugMode And Not g_LeaveSourceCode Then
                     ' For batch builds only build.bat is removed here, since the batch has already
                     ' deleted the sources.
-                    deleteFile(BatFilePath)
+                    deleteFile(g_ProjectLocationPath + "\build.bat")
                 End If
             End If
 
