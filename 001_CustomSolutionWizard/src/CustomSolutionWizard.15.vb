@@ -39,8 +39,8 @@ Partial Public Class CustomSolutionWizard
         Dim autoComputeOutputNormCoeff As Boolean
         Dim normalizeOutputByChannel As Boolean
         getNormalizationSettings(outputNormMin, outputNormMax, autoComputeOutputNormCoeff, normalizeOutputByChannel, BB, nameOfCriterionAxon, "Desired Signal")
-        ' The tab count is fixed at one here, so every line gets exactly one leading tab.
-        Dim tabString As String = createTabString(1)
+        ' Every line gets numberOfTabs leading tabs.
+        Dim tabString As String = createTabString(numberOfTabs)
         Dim initializationFlashes As String = ""
         ' Format follows the current culture, which can use a comma as the decimal separator.
         ' The text goes through ConvertCommaToDecimal before it is written as a C++ literal.
@@ -202,7 +202,7 @@ Partial Public Class CustomSolutionWizard
     End Function
 
     Public Sub sortArrayRowsGivenSortColumn(ByRef anArray(,) As String, ByVal sortColumn As Integer, Optional ByVal startingRow As Integer = -1, Optional ByVal endingRow As Integer = -1)
-        'THE 2 DIMENSIONAL ARRAY PASSED IT IS SORTED BY ROW ACCORDING TO THE STRING
+        'THE 2 DIMENSIONAL ARRAY PASSED IT IS SORTED BY ROW ACCORDING TO THE NUMERIC
         'VALUES IN A SPECIFIED COLUMN
         If startingRow < 0 Then
             startingRow = LBound(anArray)
@@ -219,7 +219,7 @@ Partial Public Class CustomSolutionWizard
                 ' The swap happens only on a strictly greater value, so rows with equal keys
                 ' keep their earlier order. The left sort inside a run of equal bottoms
                 ' depends on this.
-                If anArray(M - 1, sortColumn) > anArray(M, sortColumn) Then
+                If CDbl(anArray(M - 1, sortColumn)) > CDbl(anArray(M, sortColumn)) Then
                     Dim Q As Integer
                     Dim tempVariable As Object
                     ' The whole row is swapped across every column, so the name in column 0

@@ -12,15 +12,15 @@ Public Class HelperTests
     End Function
 
     <Fact>
-    Public Sub ComponentsOrderByBottomThenLeft_ComparedAsText()
+    Public Sub ComponentsOrderByBottomThenLeft_ComparedAsNumbers()
         Dim breadboard As Object = Open("[low]|kind = Momentum Step Gradient Engine|bottom = 20|left = 5",
                                         "[right]|kind = Momentum Step Gradient Engine|bottom = 100|left = 300",
                                         "[left]|kind = Momentum Step Gradient Engine|bottom = 100|left = 40",
                                         "[step]|kind = Step Gradient Engine|bottom = 1|left = 1")
         Using form As New Wizard()
-            ' The positions are sorted as text ("100" before "20", "300" before "40"); rows of
+            ' The positions are sorted as numbers (20 before 100, 40 before 300); rows of
             ' equal bottom are then sorted by left.
-            Assert.Equal(New String() {"right", "left", "low"}, CType(form.getMomentumArrayOrderedByPosition(breadboard), String()))
+            Assert.Equal(New String() {"low", "left", "right"}, CType(form.getMomentumArrayOrderedByPosition(breadboard), String()))
             Assert.Null(form.getTDNNAxonArrayOrderedByPosition(breadboard))
         End Using
     End Sub
