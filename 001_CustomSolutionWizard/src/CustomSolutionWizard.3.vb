@@ -334,7 +334,7 @@ Partial Public Class CustomSolutionWizard
 
             ' activeBreadboard is only read when the application is running, because NSApp may
             ' still be set from an earlier pass.
-            NSBB = NSApp.activeBreadboard
+            If NSApp IsNot Nothing Then NSBB = NSApp.activeBreadboard Else NSBB = Nothing
             ' With no active diagram, only "open existing" is possible, and the label shows the
             ' last chosen name.
             If NSBB Is Nothing Then ' When there is no active breadboard
@@ -392,7 +392,7 @@ Partial Public Class CustomSolutionWizard
     End Sub
 
     Private Sub HelpButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HelpButton.Click
-        Help.ShowHelp(sender, "CustomSolutionWizard.chm", HelpNavigator.TableOfContents, Nothing)
+        Help.ShowHelp(sender, g_CSWHelpPathName, HelpNavigator.TableOfContents, Nothing)
     End Sub
 
     ''' <summary>
