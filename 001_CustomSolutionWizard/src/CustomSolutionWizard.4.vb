@@ -288,8 +288,9 @@ LoadBBErrorHandler: ''Handles an error from within the LoadBB function
             componentKind = NCInfo(i, 1)
             backpropPosition = componentKind.IndexOf("Backprop")
             ' This stays in effect for the rest of the loop. A failing send skips the assignment,
-            ' so fireResult keeps the previous axon's result, or Nothing on the first pass.
+            ' so fireResult stays False for that axon.
             On Error Resume Next
+            fireResult = False
             fireResult = NSBB.send(NCInfo(i, 0) + ".fireNext()")
             ' Backprop axons are still fired, but a False result from them never fails the check.
             If backpropPosition = -1 And fireResult = False Then
