@@ -162,6 +162,7 @@ Partial Public Class CustomSolutionWizard
                 Exit Function
             End If
         End If
+        visualBasic6PathName = pathName + "\vb6.exe"
     End Function
 
     ''' <summary>
