@@ -584,14 +584,14 @@ Partial Public Class CustomSolutionWizard
 
             ' The DLL, input and desired paths are written as full paths inside single-quoted
             ' MATLAB strings, joined with "\".
-            fileNumber.WriteLine("mynet.dllPath = '" & projectPath & "\" & dllName & "';")
+            fileNumber.WriteLine("mynet.dllPath = '" & Replace(projectPath, "'", "''") & "\" & dllName & "';")
 
-            fileNumber.WriteLine("mynet.bstWtsPathName = '" & bestWeightsPathName & "';")
+            fileNumber.WriteLine("mynet.bstWtsPathName = '" & Replace(bestWeightsPathName, "'", "''") & "';")
 
             fileNumber.WriteLine("mynet.epochs = " & CStr(numEpochs) & ";")
 
-            fileNumber.WriteLine("x = load ('" & projectPath & "\" & inputsFName & "');")
-            fileNumber.WriteLine("y = load ('" & projectPath & "\" & desiredsFName & "');")
+            fileNumber.WriteLine("x = load ('" & Replace(projectPath, "'", "''") & "\" & inputsFName & "');")
+            fileNumber.WriteLine("y = load ('" & Replace(projectPath, "'", "''") & "\" & desiredsFName & "');")
 
             ' The \n and \t sequences are written as-is and are expanded by MATLAB's fprintf, not
             ' by Visual Basic.
