@@ -155,6 +155,7 @@ importExcelFileFail:
 			End If
 		End If
 		
+		Try
 		Excel.Visible = False
 		Excel.Workbooks.Open(shellFileAndPath)
 		' The shell workbook is captured before any import. Each import opens another workbook and
@@ -191,8 +192,12 @@ importExcelFileFail:
 		End If
 		' Close(True) saves the shell over its own file before the hidden instance quits.
 		newWorkbook.Close(True)
+		Finally
+		' Alerts are off so an unsaved shell left open does not block Quit with a hidden prompt.
+		Excel.DisplayAlerts = False
 		Excel.Quit()
 		Excel = Nothing
+		End Try
 		
 	End Function
 
@@ -227,6 +232,7 @@ importExcelFileFail:
 		
 importAccessFileFail: 
 		
+		Access.DoCmd.SetWarnings(True)
 		importGlobalsToAccessShell = False
 	End Function
 
