@@ -1158,21 +1158,20 @@ Partial Public Class CustomSolutionWizard
                 ' From VCPP9Shell on, C++ GPU files go into Debug and Release at the project root
                 ' for both bitnesses, rather than the bin layout used by the Visual Basic shells.
                 If g_CUDAPro Then
+                    ' File.Exists is False for these folders too, so MkDir always runs and On
+                    ' Error Resume Next absorbs the error when the folder exists.
+                    If System.IO.File.Exists(g_ProjectLocationPath & "\Debug") = False Then
+                        On Error Resume Next
+                        MkDir(g_ProjectLocationPath & "\Debug")
+                        On Error GoTo 0
+                    End If
+
+                    If System.IO.File.Exists(g_ProjectLocationPath & "\Release") = False Then
+                        On Error Resume Next
+                        MkDir(g_ProjectLocationPath & "\Release")
+                        On Error GoTo 0
+                    End If
                     If g_ProcessorType = "x64" Then
-
-                        ' File.Exists is False for these folders too, so MkDir always runs and On
-                        ' Error Resume Next absorbs the error when the folder exists.
-                        If System.IO.File.Exists(g_ProjectLocationPath & "\Debug") = False Then
-                            On Error Resume Next
-                            MkDir(g_ProjectLocationPath & "\Debug")
-                            On Error GoTo 0
-                        End If
-
-                        If System.IO.File.Exists(g_ProjectLocationPath & "\Release") = False Then
-                            On Error Resume Next
-                            MkDir(g_ProjectLocationPath & "\Release")
-                            On Error GoTo 0
-                        End If
 
                         FileCopy(g_CSWPath & "\ProjectShells\hessian_queued_nocache.clenc", g_ProjectLocationPath & "\Debug\hessian_queued_nocache.clenc")
                         FileCopy(g_CSWPath & "\ProjectShells\hessian_queued_nocache_double.clenc", g_ProjectLocationPath & "\Debug\hessian_queued_nocache_double.clenc")
@@ -1216,18 +1215,18 @@ Partial Public Class CustomSolutionWizard
                 FileCopy(g_CSWPath & "\ProjectShells\NSNetwork.h", g_ProjectLocationPath & "\NSNetwork.h")
                 If g_CUDAPro Then
 
+                    If System.IO.File.Exists(g_ProjectLocationPath & "\Debug") = False Then
+                        On Error Resume Next
+                        MkDir(g_ProjectLocationPath & "\Debug")
+                        On Error GoTo 0
+                    End If
+
+                    If System.IO.File.Exists(g_ProjectLocationPath & "\Release") = False Then
+                        On Error Resume Next
+                        MkDir(g_ProjectLocationPath & "\Release")
+                        On Error GoTo 0
+                    End If
                     If g_ProcessorType = "x64" Then
-
-                        If System.IO.File.Exists(g_ProjectLocationPath & "\Debug") = False Then
-                            On Error Resume Next
-                            MkDir(g_ProjectLocationPath & "\Debug")
-                        End If
-
-                        If System.IO.File.Exists(g_ProjectLocationPath & "\Release") = False Then
-                            On Error Resume Next
-                            MkDir(g_ProjectLocationPath & "\Release")
-                            On Error GoTo 0
-                        End If
 
                         FileCopy(g_CSWPath & "\ProjectShells\hessian_queued_nocache.clenc", g_ProjectLocationPath & "\Debug\hessian_queued_nocache.clenc")
                         FileCopy(g_CSWPath & "\ProjectShells\hessian_queued_nocache_double.clenc", g_ProjectLocationPath & "\Debug\hessian_queued_nocache_double.clenc")
@@ -1271,19 +1270,18 @@ Partial Public Class CustomSolutionWizard
                 FileCopy(g_CSWPath & "\ProjectShells\NSNetwork.cpp", g_ProjectLocationPath & "\NSNetwork.cpp")
                 FileCopy(g_CSWPath & "\ProjectShells\NSNetwork.h", g_ProjectLocationPath & "\NSNetwork.h")
                 If g_CUDAPro Then
+                    If System.IO.File.Exists(g_ProjectLocationPath & "\Debug") = False Then
+                        On Error Resume Next
+                        MkDir(g_ProjectLocationPath & "\Debug")
+                        On Error GoTo 0
+                    End If
+
+                    If System.IO.File.Exists(g_ProjectLocationPath & "\Release") = False Then
+                        On Error Resume Next
+                        MkDir(g_ProjectLocationPath & "\Release")
+                        On Error GoTo 0
+                    End If
                     If g_ProcessorType = "x64" Then
-
-                        If System.IO.File.Exists(g_ProjectLocationPath & "\Debug") = False Then
-                            On Error Resume Next
-                            MkDir(g_ProjectLocationPath & "\Debug")
-                            On Error GoTo 0
-                        End If
-
-                        If System.IO.File.Exists(g_ProjectLocationPath & "\Release") = False Then
-                            On Error Resume Next
-                            MkDir(g_ProjectLocationPath & "\Release")
-                            On Error GoTo 0
-                        End If
 
                         FileCopy(g_CSWPath & "\ProjectShells\hessian_queued_nocache.clenc", g_ProjectLocationPath & "\Debug\hessian_queued_nocache.clenc")
                         FileCopy(g_CSWPath & "\ProjectShells\hessian_queued_nocache_double.clenc", g_ProjectLocationPath & "\Debug\hessian_queued_nocache_double.clenc")
@@ -1329,19 +1327,18 @@ Partial Public Class CustomSolutionWizard
                 FileCopy(g_CSWPath & "\ProjectShells\NSNetwork12.cpp", g_ProjectLocationPath & "\NSNetwork.cpp")
                 FileCopy(g_CSWPath & "\ProjectShells\NSNetwork12.h", g_ProjectLocationPath & "\NSNetwork.h")
                 If g_CUDAPro Then
+                    If System.IO.File.Exists(g_ProjectLocationPath & "\Debug") = False Then
+                        On Error Resume Next
+                        MkDir(g_ProjectLocationPath & "\Debug")
+                        On Error GoTo 0
+                    End If
+
+                    If System.IO.File.Exists(g_ProjectLocationPath & "\Release") = False Then
+                        On Error Resume Next
+                        MkDir(g_ProjectLocationPath & "\Release")
+                        On Error GoTo 0
+                    End If
                     If g_ProcessorType = "x64" Then
-
-                        If System.IO.File.Exists(g_ProjectLocationPath & "\Debug") = False Then
-                            On Error Resume Next
-                            MkDir(g_ProjectLocationPath & "\Debug")
-                            On Error GoTo 0
-                        End If
-
-                        If System.IO.File.Exists(g_ProjectLocationPath & "\Release") = False Then
-                            On Error Resume Next
-                            MkDir(g_ProjectLocationPath & "\Release")
-                            On Error GoTo 0
-                        End If
 
                         FileCopy(g_CSWPath & "\ProjectShells\hessian_queued_nocache.clenc", g_ProjectLocationPath & "\Debug\hessian_queued_nocache.clenc")
                         FileCopy(g_CSWPath & "\ProjectShells\hessian_queued_nocache_double.clenc", g_ProjectLocationPath & "\Debug\hessian_queued_nocache_double.clenc")
@@ -1383,19 +1380,18 @@ Partial Public Class CustomSolutionWizard
                 FileCopy(g_CSWPath & "\ProjectShells\NSNetwork14.cpp", g_ProjectLocationPath & "\NSNetwork.cpp")
                 FileCopy(g_CSWPath & "\ProjectShells\NSNetwork14.h", g_ProjectLocationPath & "\NSNetwork.h")
                 If g_CUDAPro Then
+                    If System.IO.File.Exists(g_ProjectLocationPath & "\Debug") = False Then
+                        On Error Resume Next
+                        MkDir(g_ProjectLocationPath & "\Debug")
+                        On Error GoTo 0
+                    End If
+
+                    If System.IO.File.Exists(g_ProjectLocationPath & "\Release") = False Then
+                        On Error Resume Next
+                        MkDir(g_ProjectLocationPath & "\Release")
+                        On Error GoTo 0
+                    End If
                     If g_ProcessorType = "x64" Then
-
-                        If System.IO.File.Exists(g_ProjectLocationPath & "\Debug") = False Then
-                            On Error Resume Next
-                            MkDir(g_ProjectLocationPath & "\Debug")
-                            On Error GoTo 0
-                        End If
-
-                        If System.IO.File.Exists(g_ProjectLocationPath & "\Release") = False Then
-                            On Error Resume Next
-                            MkDir(g_ProjectLocationPath & "\Release")
-                            On Error GoTo 0
-                        End If
 
                         FileCopy(g_CSWPath & "\ProjectShells\hessian_queued_nocache.clenc", g_ProjectLocationPath & "\Debug\hessian_queued_nocache.clenc")
                         FileCopy(g_CSWPath & "\ProjectShells\hessian_queued_nocache_double.clenc", g_ProjectLocationPath & "\Debug\hessian_queued_nocache_double.clenc")
