@@ -100,6 +100,7 @@ Public Class frmLicenseFolderCreator
             If proc.HasExited Then
                 exitCode = proc.ExitCode
             End If
+            proc.Dispose()
             If checkNonZeroExitCode AndAlso exitCode <> 0 Then
                 result = False
                 errorMessage = "Failed executing " & fileName & " " & arguments & ": RC=" & exitCode
