@@ -13,7 +13,7 @@ Module mainModule
         <VBFixedString(128), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValArray, SizeConst:=128)> Dim szCSDVersion() As Char
     End Structure
 
-    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByRef lpClassName As String, ByRef lpWindowName As String) As Integer
+    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
 
     Public Sub Main()
         Dim oAddIn As Object
@@ -122,15 +122,16 @@ GetRunningReferenceFalse:
         ' (2) the component was not registered. If the component is part of your application you can register it in your setup program.
         On Error GoTo GetObjectException
 
-        ' A second attach attempt. Error 429 means nothing is running, so a new instance is
-        ' created. Any other error skips creation and returns False.
-        g_ExcelApp = GetObject(, "Excel.Application")
+        ' A new instance is requested, never an attach to a running one. Error 429 means this
+        ' request failed, so a new instance is created directly. Any other error returns False.
+        g_ExcelApp = GetObject("", "Excel.Application")
         g_ExcelApp.Visible = True
         Return True
 
 GetObjectException:
         If Err.Number = 429 Then
 
+            On Error GoTo -1
             On Error GoTo CreateObjectException
             ' If creation fails, control falls to CreateObjectException and Main returns without
             ' touching add-ins.
