@@ -2906,7 +2906,9 @@ Friend Class clsNDLicensing
                 m_Name = Path.GetFileName(filePath)
                 m_Data = File.ReadAllBytes(filePath)
             Catch ex As Exception
-                'Ignore
+                'Pass read failure on to the caller
+                Call Clear()
+                Throw
             End Try
         End Sub
 
