@@ -481,6 +481,8 @@ Public Class clsNDOnlineContent
                 m_Status = OnlineContentStatusEnum.Error_FileNotAvailable
                 ' The download date is left unchanged here, so the next list request starts a new
                 ' download.
+                m_DownloadClient.CancelAsync()
+                m_DownloadClient.Dispose()
                 m_DownloadClient = Nothing
                 returnValue = False
                 m_LastErrorMessage = "News request timed out."
