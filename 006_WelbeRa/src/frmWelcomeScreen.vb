@@ -728,6 +728,16 @@ Public Class frmWelcomeScreen
         Dim ReturnValue As Boolean = True
         Dim OnlineContentList As List(Of clsNDOnlineContent.OnlineContentElement)
 
+        If m_OnlineContent Is Nothing Then
+            lblNews1.Text = "News service not available."
+            lblNews1.Visible = True
+            lblNews2.Visible = False
+            lblNews3.Visible = False
+            lblNews4.Visible = False
+            m_PendingNewsUpdate = False
+            Return ReturnValue
+        End If
+
         OnlineContentList = m_OnlineContent.GetOnlineContentList(False)
 
         If OnlineContentList.Count > 0 Then
@@ -1043,6 +1053,10 @@ Public Class frmWelcomeScreen
     Private Sub lblNews1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblNews1.Click
         Dim OnlineContentList As List(Of clsNDOnlineContent.OnlineContentElement)
 
+        If m_OnlineContent Is Nothing Then
+            Exit Sub
+        End If
+
         OnlineContentList = m_OnlineContent.GetOnlineContentList(False)
         ' Re-reads the list and checks its length, so clicking a label that shows "Loading..." or
         ' an error does nothing. Index 0 pairs with lblNews1, and the other news handlers use 1 to
@@ -1059,6 +1073,10 @@ Public Class frmWelcomeScreen
     Private Sub lblNews2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblNews2.Click
         Dim OnlineContentList As List(Of clsNDOnlineContent.OnlineContentElement)
 
+        If m_OnlineContent Is Nothing Then
+            Exit Sub
+        End If
+
         OnlineContentList = m_OnlineContent.GetOnlineContentList(False)
         If OnlineContentList.Count > 1 Then
             If m_ProspectStateFlags <> WelbeRa.FailedProspectStateFlags.None Then
@@ -1072,6 +1090,10 @@ Public Class frmWelcomeScreen
     Private Sub lblNews3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblNews3.Click
         Dim OnlineContentList As List(Of clsNDOnlineContent.OnlineContentElement)
 
+        If m_OnlineContent Is Nothing Then
+            Exit Sub
+        End If
+
         OnlineContentList = m_OnlineContent.GetOnlineContentList(False)
         If OnlineContentList.Count > 2 Then
             If m_ProspectStateFlags <> WelbeRa.FailedProspectStateFlags.None Then
@@ -1084,6 +1106,10 @@ Public Class frmWelcomeScreen
 
     Private Sub lblNews4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblNews4.Click
         Dim OnlineContentList As List(Of clsNDOnlineContent.OnlineContentElement)
+
+        If m_OnlineContent Is Nothing Then
+            Exit Sub
+        End If
 
         OnlineContentList = m_OnlineContent.GetOnlineContentList(False)
         If OnlineContentList.Count > 3 Then
@@ -1100,7 +1126,9 @@ Public Class frmWelcomeScreen
             m_ProspectStateFlags = m_ProspectStateFlags Or _
                 WelbeRa.FailedProspectStateFlags.AccessedExternalContent
         End If
-        FileSystem_DisplayURLInBrowser(m_OnlineContent.GetOnlineContentURL, True)
+        If Not m_OnlineContent Is Nothing Then
+            FileSystem_DisplayURLInBrowser(m_OnlineContent.GetOnlineContentURL, True)
+        End If
     End Sub
 
 #End Region
