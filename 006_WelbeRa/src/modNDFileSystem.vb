@@ -526,7 +526,7 @@ Module modNDFileSystem
         errorMessage = ""
 
         Dim exitCode As Integer
-        Dim process As System.Diagnostics.Process
+        Dim process As System.Diagnostics.Process = Nothing
         Dim processID As Integer
         Dim processInfo As System.Diagnostics.ProcessStartInfo
         Try
@@ -566,6 +566,8 @@ Module modNDFileSystem
         Catch ex As Exception
             returnValue = False
             errorMessage = "Exception executing " & fileName & " " & arguments & ": " & ex.Message
+        Finally
+            If process IsNot Nothing Then process.Dispose()
         End Try
 
         Return returnValue
@@ -683,7 +685,7 @@ Module modNDFileSystem
 
                     If FileSystem_Stub_StopImmediately() AndAlso Not ignoreStop Then
                         maxAttempts = attempts
-                    ElseIf createIfNotFound Then
+                    Else
 
                         Dim delayInSeconds As Integer = attempts * baseDelayInSeconds
                         FileSystem_Stub_Sleep(delayInSeconds, "Waiting " & delayInSeconds & " seconds to locate folder...", ignoreStop, True)
@@ -1356,12 +1358,12 @@ Module modNDFileSystem
                 End If
                 ' (OI)(CI) makes the grant inherit to files and subfolders. It is tried unelevated
                 ' first and retried elevated only when the exit code is nonzero.
-                returnValue = FileSystem_ExecuteCommand("icacls", """" & pathName & """ /grant " &
-                                                    group & ":(OI)(CI)" & permission, "", False, True)
+                returnValue = FileSystem_ExecuteCommand("icacls", """" & pathName & """ /grant """ &
+                                                    group & ":(OI)(CI)" & permission & """", "", False, True)
 
                 If Not returnValue Then
-                    returnValue = FileSystem_ExecuteCommand("icacls", """" & pathName & """ /grant " &
-                                                    group & ":(OI)(CI)" & permission, "", True, True)
+                    returnValue = FileSystem_ExecuteCommand("icacls", """" & pathName & """ /grant """ &
+                                                    group & ":(OI)(CI)" & permission & """", "", True, True)
                 End If
 
             Else
@@ -1565,9 +1567,10 @@ Module modNDFileSystem
                         ' leaving a partial file and a False result.
                         strValue.Append(strCsv).Append(IIf(CBool(subject.Item(column.ColumnName)), -1, 0))
                     Else
-                        ' Other values are written as their default string form without quoting.
+                        ' Other values are written as their default string form, quoted only when
+                        ' they contain a comma, quote or line break.
                         ' DBNull writes as an empty field.
-                        strValue.Append(strCsv).Append(subject.Item(column.ColumnName))
+                        strValue.Append(strCsv).Append(FileSystem_CsvField(subject.Item(column.ColumnName).ToString()))
                     End If
                     strCsv = ","
                 Next
@@ -1588,6 +1591,12 @@ Module modNDFileSystem
         End Try
 
         Return returnValue
+    End Function
+
+    Private Function FileSystem_CsvField(ByVal value As String) As String
+        If value.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then _
+            Return """" & value.Replace("""", """""") & """"
+        Return value
     End Function
 
     ''' <summary>
