@@ -263,7 +263,7 @@ Module modNDXML
             nodeChild = node(name)
             If Not nodeChild Is Nothing Then
                 nodeFound = True
-                nodeValue = CDate(nodeChild.InnerText)
+                nodeValue = Date.Parse(nodeChild.InnerText, Globalization.CultureInfo.InvariantCulture)
                 ' With compareDateOnly, only the date parts are compared, so values that differ
                 ' only in time of day still match.
                 If compareDateOnly = False AndAlso nodeValue = value Then
