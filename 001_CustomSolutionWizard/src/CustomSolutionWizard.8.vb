@@ -88,6 +88,7 @@ Partial Public Class CustomSolutionWizard
             ' Any other value, including 13 or 0, starts whatever Access version is registered.
             objAccess = CreateObject("Access.Application")
         End If
+        Try
         objAccess.Visible = False
         objAccess.OpenCurrentDatabase(shellFileAndPath) 'this just provides names for all the tables, relationships, queries, reports, etc.
      
@@ -100,8 +101,10 @@ Partial Public Class CustomSolutionWizard
         ' The database is closed before Quit, and the reference is released, so no hidden Access
         ' instance is left running.
         objAccess.CloseCurrentDatabase()
+        Finally
         objAccess.Quit()
         objAccess = Nothing
+        End Try
         Return launchAccessAndLoadData
     End Function
 
