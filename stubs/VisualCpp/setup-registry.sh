@@ -12,7 +12,7 @@ mkdir -p "$key/vs" "$key/vc"
 printf '<values>\n<value name="EnvironmentPath"\ntype="string">%s</value>\n</values>\n' "$root\\Common7\\Ide\\devenv.exe" > "$key/vs/values.xml"
 printf '<values>\n<value name="ProductDir"\ntype="string">%s</value>\n</values>\n' "$root\\VC\\" > "$key/vc/values.xml"
 
-# --- Excel 2016 and MATLAB stand-ins (issue 11): the keys the wizard reads for them ---
+# --- Excel 2016 and MATLAB stand-ins: the keys the wizard reads for them ---
 stubs=$(dirname "$root")
 hklm="${MONO_REGISTRY_PATH:-/etc/mono/registry}/LocalMachine/software"
 mkdir -p "$hklm/microsoft/office/16.0/excel/installroot" "$hklm/gallavan, inc./caldenex for matlab/4.0"
