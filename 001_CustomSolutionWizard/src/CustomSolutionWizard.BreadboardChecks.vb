@@ -185,7 +185,7 @@ LoadBBErrorHandler: ''Handles an error from within the LoadBB function
             If g_NDMode And NDModeCheck.Checked Then
                 g_Password = PasswordTextBox.Text
 
-                If Len(g_Password) < 6 Then
+                If Len(g_Password) < minPasswordLength Then
                     MsgBox("You must enter a password with a minimum length of 6 characters in order to create an adjustable DLL.", vbExclamation + vbOKOnly, APPLICATION_NAME)
                     Exit Sub
 
@@ -455,7 +455,7 @@ LoadBBErrorHandler: ''Handles an error from within the LoadBB function
         'It is also possible that the desireds do not fit into the worksheet.
         'In these cases this Function returns false.
 
-        Dim NumRows As Long, checkNumRows As Long
+        Dim NumRows As Long
         Dim NumInputChannels As Long, NumDesiredChannels As Long
 
         inputs_desireds_CanBeLoadedIntoWorksheet = True

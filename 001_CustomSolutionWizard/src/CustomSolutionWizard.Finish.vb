@@ -16,23 +16,23 @@ Partial Public Class CustomSolutionWizard
         ByVal e As System.EventArgs) _
     Handles FinishButton.Click
 
-        Dim VisualCPPIncludeDir As String
-        Dim VisualCPPPlatformSDKIncludeDir As String
-        Dim VisualCPPLibDir As String
-        Dim VisualCPPPlatformSDKLibDir As String
-        Dim VisualCPPFrameworkSDKLibDir As String
-        Dim VisualCPPBinDir As String
-        Dim VisualCPPFrameworkDir As String
-        Dim VisualCPPFrameworkVersion As String
-        Dim VisualCPPFrameworkSDKDir As String
-        Dim VisualCPPMSDevDir As String
-        Dim VisualCPPWindowsSDKDir As String
+        Dim binPath1 As String
+        Dim binPath2 As String
+        Dim idePath As String
+        Dim compilerPathName As String
+        Dim includePath1 As String
+        Dim includePath2 As String
+        Dim includePath3 As String
+        Dim linkerPathName As String
+        Dim libPath1 As String
+        Dim libPath2 As String
+        Dim libPath3 As String
         Dim VisualCPPFoundFlag As Boolean
 
         Dim retCode As Integer
 
-        Dim useFileRefs As Boolean
-        Dim useFileRefs_InputExemplars As Boolean
+        Dim commaDelimited As Boolean
+        Dim columnHeadings As Boolean
 
         Dim fullDLLName As String
         Dim fullWeightsName As String
@@ -302,20 +302,20 @@ Partial Public Class CustomSolutionWizard
         End If
 
         ' Every Access shell name is listed here and again in the Access block further down. A new
-        ' Access version has to be added in both places, or it is built without file references.
+        ' Access version has to be added in both places, or its data files are not comma delimited.
         If g_ProjectShell = "MSAccess14Shell.mdb" Or g_ProjectShell = "MSAccess12Shell.mdb" Or g_ProjectShell = "MSAccess11Shell.mdb" Or g_ProjectShell = "MSAccess10Shell.mdb" Or g_ProjectShell = "MSAccess9Shell.mdb" Or g_ProjectShell = "MSAccess8Shell.mdb" Or g_ProjectShell = "ASPShell.asp" Then
-            useFileRefs = True
+            commaDelimited = True
         Else
-            useFileRefs = False
+            commaDelimited = False
         End If
 
-        ' Only the C++ and MATLAB shells pass False for input exemplars; every other shell, Excel
-        ' and Access included, passes True. The same pair of flags is also passed for the
-        ' desired-signal file.
+        ' Only the C++ and MATLAB shells get data files without column headings; every other shell,
+        ' Excel and Access included, gets column headings. The same pair of flags is also passed
+        ' for the desired-signal file.
         If shellIsVCPP(g_ProjectShell) Or g_ProjectShell = "NSForMatlabShell.m" Then
-            useFileRefs_InputExemplars = False
+            columnHeadings = False
         Else
-            useFileRefs_InputExemplars = True
+            columnHeadings = True
         End If
 
         ' DLL-only and TradingSolutions builds write no exemplar files. A missing input component
@@ -323,7 +323,7 @@ Partial Public Class CustomSolutionWizard
         ' DLL and weights were deleted.
         If Not (g_ProjectShell = "" Or g_ProjectShell = "TradingSolutions") Then
             'Extract a copy of the Input weights and the desired exemplars data to a temp file on disk for reloading the network back into memory...
-            If Me.ExtractComponentDataToFile(NSBB, InputAxonName, "Pre-Activity", defaultInputExemplarsPathAndFileName, useFileRefs, useFileRefs_InputExemplars) = False Then
+            If Me.ExtractComponentDataToFile(NSBB, InputAxonName, "Pre-Activity", defaultInputExemplarsPathAndFileName, commaDelimited, columnHeadings) = False Then
                 MsgBox("Either an input component was not found on the input axon or the input component does not support multistream.", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
@@ -331,15 +331,13 @@ Partial Public Class CustomSolutionWizard
             ' to recall-only. This has to stay after the network-type decision above, which
             ' assigns g_ShellIsRecallOnly and would otherwise overwrite it. g_OverallNetworkType
             ' is not touched here.
-            If Me.ExtractComponentDataToFile(NSBB, CriterionName, "Desired Signal", defaultDesiredExemplarsPathAndFileName, useFileRefs, useFileRefs_InputExemplars) = False Then g_ShellIsRecallOnly = True
+            If Me.ExtractComponentDataToFile(NSBB, CriterionName, "Desired Signal", defaultDesiredExemplarsPathAndFileName, commaDelimited, columnHeadings) = False Then g_ShellIsRecallOnly = True
         End If
 
-        Dim BestWeights As String
         ' These are bare file names without the folder. Only the MATLAB shell receives them,
         ' alongside the full best-weights path.
         Dim RelFullDLLName = BBName & "dll"
         Dim RelFullWeightsName = BBName & "nsw"
-        BestWeights = "BestWeights.nsw"
 
         Dim FullBestWeights As String
         ' The best-weights file always has the fixed name BestWeights.nsw in the project location.
@@ -1431,17 +1429,17 @@ Partial Public Class CustomSolutionWizard
         ' found, the folder keeps the new shell files but gets no DLL, and the old DLL and weights
         ' are already gone.
         VisualCPPFoundFlag = getVisualCPPPaths( _
-            VisualCPPIncludeDir, _
-            VisualCPPPlatformSDKIncludeDir, _
-            VisualCPPLibDir, _
-            VisualCPPPlatformSDKLibDir, _
-            VisualCPPFrameworkSDKLibDir, _
-            VisualCPPBinDir, _
-            VisualCPPFrameworkDir, _
-            VisualCPPFrameworkVersion, _
-            VisualCPPFrameworkSDKDir, _
-            VisualCPPMSDevDir, _
-            VisualCPPWindowsSDKDir, _
+            binPath1, _
+            binPath2, _
+            idePath, _
+            compilerPathName, _
+            includePath1, _
+            includePath2, _
+            includePath3, _
+            linkerPathName, _
+            libPath1, _
+            libPath2, _
+            libPath3, _
             retCode)
         If VisualCPPFoundFlag Then
             ' Test mode stops here: the shell files are generated, but no DLL is compiled and the

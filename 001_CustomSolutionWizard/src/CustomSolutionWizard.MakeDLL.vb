@@ -13,38 +13,37 @@ Partial Public Class CustomSolutionWizard
     ''' </summary>
     Public Function MakeDLL() As Boolean
         Dim BBCPPitem As String
-        Dim CppFile As String
-        Dim sBBName As String
+        Dim bestWeightsPathName As String
+        Dim weightsPathName As String
         Dim i As Integer
-        Dim j As Integer
+        Dim backpropCount As Integer
         Dim ListOfBackpropComponents() As String
         Dim ListOfNonBackpropComponents() As String
-        Dim count As Integer
-        Dim StackLayers As String
+        Dim nonBackpropCount As Integer
+        Dim outputAxonInterconnections As String
         Dim SetNextString As String
         Dim SetNextPosition As Integer
         Dim EndOfSetNext As Integer
-        Dim IncludePath, MSDevPath, VCBinPath, CPlusPlusPath As String
+        Dim binPath1, binPath2, idePath, CPlusPlusPath As String
         Dim IncludePath2, IncludePath3, IncludePath4 As String
         Dim LinkPath, LibPath, LibPath2, LibPath3 As String
         Dim LibFiles As String
-        Dim Library4 As String
+        Dim gpuLibraries As String
         Dim RecallExists, resetNetworkFlash As String
-        Dim DLLSourceExt, DLLObjExt, bbCompFile, DLLCompLibFile As String
-        Dim inStringExport As String
+        Dim DLLSourceFile, DLLObjFile, DLLExpFile, DLLLibFile As String
+        Dim compileSwitches As String
         Dim myStream As System.IO.StreamWriter
-        Dim BatFilePath As String
+        Dim buildCommand As String
         Dim DriveString As String
         Dim MSVCVersion As Integer
-        Dim PathsFound As Boolean
         Dim systemPathName As String
-        Dim stringMC As Object
-        Dim SMI As Integer
-        Dim stringMC2 As Object
+        Dim gradientComponents As Object
+        Dim gradientComponentCount As Integer
+        Dim stepSizeComponents As Object
         Dim HiddenAxons As Object
-        Dim md As Object
+        Dim momentumComponents As Object
         Dim GradientInfo As Object
-        Dim DimInfo As Object
+        Dim tdnnAxons As Object
         Dim CPPLibraryPathName As String
 
         'the following line must be the first line of the error handling
@@ -167,13 +166,13 @@ Partial Public Class CustomSolutionWizard
         ' BBName carries a trailing dot, as the check against "Breadboard1." below shows. So
         ' "Breadboard1." gives "Breadboard1.nsw", and the cpp, obj, exp, lib and dll names are
         ' built the same way.
-        sBBName = g_ProjectLocationPath & "\" & BBName & "nsw"
-        CppFile = g_ProjectLocationPath & "\BestWeights.nsw"
+        weightsPathName = g_ProjectLocationPath & "\" & BBName & "nsw"
+        bestWeightsPathName = g_ProjectLocationPath & "\BestWeights.nsw"
 
-        NSBB.send(ControlName & ". saveWeightsEval (""" & sBBName & """)")
+        NSBB.send(ControlName & ". saveWeightsEval (""" & weightsPathName & """)")
         ' BestWeights.nsw is written only for a non-empty shell other than TradingSolutions.
         If g_ProjectShell <> "" And g_ProjectShell <> "TradingSolutions" Then
-            NSBB.send(ControlName & ". saveWeightsEval (""" & CppFile & """)")
+            NSBB.send(ControlName & ". saveWeightsEval (""" & bestWeightsPathName & """)")
         End If
         ' Ends the flash session opened at the start before components are removed. A new session
         ' is opened after the macro engines are deleted and before fragments are gathered.
@@ -201,10 +200,10 @@ Partial Public Class CustomSolutionWizard
         NSBB.flashGetReady()
         NSBB.selectkind("Engine", False)
         NCInfo = NSBB.getSelection()
-        j = 0
-        count = 0
+        backpropCount = 0
+        nonBackpropCount = 0
         ' Both arrays are sized to the whole selection because any component can land in either
-        ' list. j and count hold the used lengths; slots past them stay Nothing and are never
+        ' list. backpropCount and nonBackpropCount hold the used lengths; slots past them stay Nothing and are never
         ' read.
         ReDim ListOfBackpropComponents(UBound(NCInfo))
         ReDim ListOfNonBackpropComponents(UBound(NCInfo))
@@ -215,11 +214,11 @@ Partial Public Class CustomSolutionWizard
             If NSBB.send(NCInfo(i, 0) & ".flashEnabled()") = True Then
                 If NSBB.send(NCInfo(i, 0) & ".isKindOf(""Axon"")") = True Then
                     If NSBB.send(NCInfo(i, 0) & ".isBackpropComponent()") = True Then
-                        ListOfBackpropComponents(j) = NCInfo(i, 0)
-                        j = j + 1
+                        ListOfBackpropComponents(backpropCount) = NCInfo(i, 0)
+                        backpropCount = backpropCount + 1
                     Else
-                        ListOfNonBackpropComponents(count) = NCInfo(i, 0)
-                        count = count + 1
+                        ListOfNonBackpropComponents(nonBackpropCount) = NCInfo(i, 0)
+                        nonBackpropCount = nonBackpropCount + 1
                     End If
                 End If
             End If
@@ -228,11 +227,11 @@ Partial Public Class CustomSolutionWizard
             If NSBB.send(NCInfo(i, 0) & ".flashEnabled()") = True Then
                 If NSBB.send(NCInfo(i, 0) & ".isKindOf(""Axon"")") = False Then
                     If NSBB.send(NCInfo(i, 0) & ".isBackpropComponent()") = True Then
-                        ListOfBackpropComponents(j) = NCInfo(i, 0)
-                        j = j + 1
+                        ListOfBackpropComponents(backpropCount) = NCInfo(i, 0)
+                        backpropCount = backpropCount + 1
                     Else
-                        ListOfNonBackpropComponents(count) = NCInfo(i, 0)
-                        count = count + 1
+                        ListOfNonBackpropComponents(nonBackpropCount) = NCInfo(i, 0)
+                        nonBackpropCount = nonBackpropCount + 1
                     End If
                 End If
             End If
@@ -240,9 +239,9 @@ Partial Public Class CustomSolutionWizard
 
         StatusText.Text = "Getting component info..."
         If g_OverallNetworkType = NetworkTypeEnum.ntLearning Then
-            ' Backprop fragments are gathered only for learning networks. For other networks j may
+            ' Backprop fragments are gathered only for learning networks. For other networks backpropCount may
             ' still be nonzero, and those components are ignored.
-            For i = 0 To j - 1    'do backpropagation components
+            For i = 0 To backpropCount - 1    'do backpropagation components
                 BackInitFlashes = BackInitFlashes + NSBB.getFlashInitialization(ListOfBackpropComponents(i), "")
                 BackPreInterFlashes = BackPreInterFlashes + NSBB.getFlashPreInterconnection(ListOfBackpropComponents(i), "")
                 BackInterFlashes = BackInterFlashes + NSBB.getFlashInterconnections(ListOfBackpropComponents(i), "")
@@ -330,26 +329,26 @@ Partial Public Class CustomSolutionWizard
                 End If
             Next i
         End If
-        For i = 0 To count - 1    ' do non-backpropagation components
+        For i = 0 To nonBackpropCount - 1    ' do non-backpropagation components
             InitFlashes = InitFlashes + NSBB.getFlashInitialization(ListOfNonBackpropComponents(i), "")
             PreInterFlashes = PreInterFlashes + NSBB.getFlashPreInterconnection(ListOfNonBackpropComponents(i), "")
             ' The output axon's link to the criterion is moved out of the recall interconnections
             ' and into BackInterFlashes, so the recall code never refers to the criterion. Only
             ' the first match is moved, and the match ignores case.
             If CriterionName <> "" And ListOfNonBackpropComponents(i) = OutputAxonName Then
-                StackLayers = NSBB.getFlashInterconnections(OutputAxonName, "")
+                outputAxonInterconnections = NSBB.getFlashInterconnections(OutputAxonName, "")
                 SetNextString = OutputAxonName & "->setNext(" & CriterionName & ");"
-                SetNextPosition = InStr(1, StackLayers, SetNextString, vbTextCompare)
+                SetNextPosition = InStr(1, outputAxonInterconnections, SetNextString, vbTextCompare)
                 If SetNextPosition > 0 Then
                     EndOfSetNext = SetNextPosition + Len(SetNextString) - 1
-                    ' InStr is 1-based and Substring is 0-based. Example: StackLayers is "xy" &
+                    ' InStr is 1-based and Substring is 0-based. Example: outputAxonInterconnections is "xy" &
                     ' "Out->setNext(Crit);" & "z" (22 chars). That gives SetNextPosition 3 and
                     ' EndOfSetNext 3 + 19 - 1 = 21. Substring(0, 2) keeps "xy" and Substring(21,
                     ' 1) keeps "z", so exactly the 19-character call is cut out.
-                    InterFlashes = InterFlashes & StackLayers.Substring(0, SetNextPosition - 1) & StackLayers.Substring(EndOfSetNext, Len(StackLayers) - EndOfSetNext)
+                    InterFlashes = InterFlashes & outputAxonInterconnections.Substring(0, SetNextPosition - 1) & outputAxonInterconnections.Substring(EndOfSetNext, Len(outputAxonInterconnections) - EndOfSetNext)
                     BackInterFlashes = BackInterFlashes & SetNextString
                 Else
-                    InterFlashes = InterFlashes & StackLayers
+                    InterFlashes = InterFlashes & outputAxonInterconnections
                 End If
             Else
                 InterFlashes = InterFlashes + NSBB.getFlashInterconnections(ListOfNonBackpropComponents(i), "")
@@ -458,44 +457,44 @@ Partial Public Class CustomSolutionWizard
         ' These are the control's prototypes, skipped in the recall loop and kept with the
         ' backprop prototypes instead.
         BackFunctionPrototypes = BackFunctionPrototypes + NSBB.getFunctionPrototypes(ControlName)
-        stringMC = getGradientComponentArrayOrderedByPosition(NSBB)
-        If stringMC Is Nothing Then
-            SMI = 0
+        gradientComponents = getGradientComponentArrayOrderedByPosition(NSBB)
+        If gradientComponents Is Nothing Then
+            gradientComponentCount = 0
         Else
-            SMI = UBound(stringMC) - LBound(stringMC) + 1
+            gradientComponentCount = UBound(gradientComponents) - LBound(gradientComponents) + 1
         End If
-        ' ReDim with SMI gives SMI + 1 slots, indexes 0 to SMI, and only 0 to SMI - 1 are filled.
+        ' ReDim with gradientComponentCount gives gradientComponentCount + 1 slots, indexes 0 to gradientComponentCount, and only 0 to gradientComponentCount - 1 are filled.
         ' With no gradient components both arrays hold one empty slot.
-        ReDim BackSetStepSizeForAllComponentsFlashes(SMI)
-        ReDim BackGetStepSizeForAllComponentsFlashes(SMI)
-        For i = 0 To SMI - 1
+        ReDim BackSetStepSizeForAllComponentsFlashes(gradientComponentCount)
+        ReDim BackGetStepSizeForAllComponentsFlashes(gradientComponentCount)
+        For i = 0 To gradientComponentCount - 1
             ' Every gradient component, ConjugateGradient included, ends up with
             ' setStepDivisor(exemplars).
-            If Not NSBB.send(stringMC(i) & ".className()") = "ConjugateGradient" Then
-                BackSetDefaultStepSizeDivisorFlashes = BackSetDefaultStepSizeDivisorFlashes & vbCr & vbLf & vbTab & stringMC(i) & "->setStepDivisor(exemplars);"
+            If Not NSBB.send(gradientComponents(i) & ".className()") = "ConjugateGradient" Then
+                BackSetDefaultStepSizeDivisorFlashes = BackSetDefaultStepSizeDivisorFlashes & vbCr & vbLf & vbTab & gradientComponents(i) & "->setStepDivisor(exemplars);"
             Else
-                If NSBB.send(stringMC(i) & ".className()") = "ConjugateGradient" Then
-                    BackSetDefaultStepSizeDivisorFlashes = BackSetDefaultStepSizeDivisorFlashes & vbCr & vbLf & vbTab & stringMC(i) & "->setStepDivisor(exemplars);"
+                If NSBB.send(gradientComponents(i) & ".className()") = "ConjugateGradient" Then
+                    BackSetDefaultStepSizeDivisorFlashes = BackSetDefaultStepSizeDivisorFlashes & vbCr & vbLf & vbTab & gradientComponents(i) & "->setStepDivisor(exemplars);"
                 Else
-                    BackSetDefaultStepSizeDivisorFlashes = BackSetDefaultStepSizeDivisorFlashes & vbCr & vbLf & vbTab & stringMC(i) & "->setStepDivisor(1);"
+                    BackSetDefaultStepSizeDivisorFlashes = BackSetDefaultStepSizeDivisorFlashes & vbCr & vbLf & vbTab & gradientComponents(i) & "->setStepDivisor(1);"
                 End If
             End If
-            BackSetStepSizeForAllComponentsFlashes(i) = createTabString(4) & stringMC(i) & "->setDefaultStepSize(newVal);"
-            BackGetStepSizeForAllComponentsFlashes(i) = createTabString(4) & "val = " & stringMC(i) & "->defaultStepSize();"
+            BackSetStepSizeForAllComponentsFlashes(i) = createTabString(4) & gradientComponents(i) & "->setDefaultStepSize(newVal);"
+            BackGetStepSizeForAllComponentsFlashes(i) = createTabString(4) & "val = " & gradientComponents(i) & "->defaultStepSize();"
         Next i
-        stringMC2 = getStepSizeComponentArrayOrderedByPosition(NSBB)
-        If stringMC2 Is Nothing Then
+        stepSizeComponents = getStepSizeComponentArrayOrderedByPosition(NSBB)
+        If stepSizeComponents Is Nothing Then
             NumberOfStepSizes = 0
         Else
             ' The counts here and below treat the arrays as zero-based, so UBound + 1 is the
             ' element count. When a helper returns Nothing the count is 0 and the matching flash
             ' arrays are not resized.
-            NumberOfStepSizes = UBound(stringMC2) + 1
+            NumberOfStepSizes = UBound(stepSizeComponents) + 1
             ReDim BackSetStepSizeFlashes(NumberOfStepSizes - 1)
             ReDim BackGetStepSizeFlashes(NumberOfStepSizes - 1)
-            For i = 0 To UBound(stringMC2)
-                BackSetStepSizeFlashes(i) = createTabString(4) & stringMC2(i) & "->setDefaultStepSize(newVal);"
-                BackGetStepSizeFlashes(i) = createTabString(4) & "val = " & stringMC2(i) & "->defaultStepSize();"
+            For i = 0 To UBound(stepSizeComponents)
+                BackSetStepSizeFlashes(i) = createTabString(4) & stepSizeComponents(i) & "->setDefaultStepSize(newVal);"
+                BackGetStepSizeFlashes(i) = createTabString(4) & "val = " & stepSizeComponents(i) & "->defaultStepSize();"
             Next i
         End If
 
@@ -566,16 +565,16 @@ Partial Public Class CustomSolutionWizard
             GetOutpuLayerBiasVarianceFlashes = createTabString(1) & "val = " & OutputAxonName & "->weightVariance();"
 
             'momentums
-            md = getMomentumArrayOrderedByPosition(NSBB)
-            If md Is Nothing Then
+            momentumComponents = getMomentumArrayOrderedByPosition(NSBB)
+            If momentumComponents Is Nothing Then
                 NumberOfMomentums = 0
             Else
-                NumberOfMomentums = UBound(md) + 1
+                NumberOfMomentums = UBound(momentumComponents) + 1
                 ReDim BackSetMomentumFlashes(NumberOfMomentums - 1)
                 ReDim BackGetMomentumFlashes(NumberOfMomentums - 1)
                 For i = 0 To NumberOfMomentums - 1
-                    BackSetMomentumFlashes(i) = createTabString(2) & md(i) & "->setDefaultMomentum(newVal);"
-                    BackGetMomentumFlashes(i) = createTabString(2) & "val = " & md(i) & "->getDefaultMomentum();"
+                    BackSetMomentumFlashes(i) = createTabString(2) & momentumComponents(i) & "->setDefaultMomentum(newVal);"
+                    BackGetMomentumFlashes(i) = createTabString(2) & "val = " & momentumComponents(i) & "->getDefaultMomentum();"
                 Next i
             End If
 
@@ -597,21 +596,21 @@ Partial Public Class CustomSolutionWizard
                 SetTemporalDimensionFlashes = getSetTemporalDimensionFlashes(NSBB, 1)
             End If
 
-            DimInfo = getTDNNAxonArrayOrderedByPosition(NSBB)
-            If DimInfo Is Nothing Then
+            tdnnAxons = getTDNNAxonArrayOrderedByPosition(NSBB)
+            If tdnnAxons Is Nothing Then
                 NumberOfTDNNAxons = 0
             Else
-                NumberOfTDNNAxons = UBound(DimInfo) + 1
+                NumberOfTDNNAxons = UBound(tdnnAxons) + 1
                 ReDim SetNumberOfTDNNTapsFlashes(NumberOfTDNNAxons - 1)
                 ReDim BackSetNumberOfTDNNTapsFlashes(NumberOfTDNNAxons - 1)
                 ReDim GetNumberOfTDNNTapsFlashes(NumberOfTDNNAxons - 1)
-                For i = 0 To UBound(DimInfo)
+                For i = 0 To UBound(tdnnAxons)
                     ' A Memory Axon whose output does not feed a Synapse stops the build here.
-                    If Not getSetTapsFlashes(SetNumberOfTDNNTapsFlashes(i), BackSetNumberOfTDNNTapsFlashes(i), DimInfo(i), 2) Then
+                    If Not getSetTapsFlashes(SetNumberOfTDNNTapsFlashes(i), BackSetNumberOfTDNNTapsFlashes(i), tdnnAxons(i), 2) Then
                         MsgBox("DLLs cannot be generated for networks in which the output of a Memory Axon is not connected to a Synapse.", MsgBoxStyle.Exclamation, APPLICATION_NAME)
                         Return False
                     End If
-                    GetNumberOfTDNNTapsFlashes(i) = createTabString(2) & "val = " & CStr(DimInfo(i)) & "->taps();"
+                    GetNumberOfTDNNTapsFlashes(i) = createTabString(2) & "val = " & CStr(tdnnAxons(i)) & "->taps();"
                 Next i
             End If
 
@@ -653,7 +652,7 @@ Partial Public Class CustomSolutionWizard
         If Dir(g_ProjectLocationPath & "\precision_specific_prototypes.h") <> "" Then
             Kill(g_ProjectLocationPath & "\precision_specific_prototypes.h")
         End If
-        PathsFound = getVisualCPPPaths(IncludePath, MSDevPath, VCBinPath, CPlusPlusPath, IncludePath2, IncludePath3, IncludePath4, LinkPath, LibPath, LibPath2, LibPath3, MSVCVersion)
+        getVisualCPPPaths(binPath1, binPath2, idePath, CPlusPlusPath, IncludePath2, IncludePath3, IncludePath4, LinkPath, LibPath, LibPath2, LibPath3, MSVCVersion)
         CPPLibraryPathName = NSApp.pathFromNS("CodeGen")
 
         ' All required files are checked before any is copied, so a missing one stops the build
@@ -773,7 +772,7 @@ Partial Public Class CustomSolutionWizard
             If MSVCVersion < 11 Then
                 FileCopy(CPPLibraryPathName & "\uuid.lib", g_ProjectLocationPath & "\uuid.lib")
             End If
-            ' Library4 below adds these two libraries to the batch link line.
+            ' gpuLibraries below adds these two libraries to the batch link line.
             FileCopy(CPPLibraryPathName & "\gpuapi.lib", g_ProjectLocationPath & "\gpuapi.lib")
             FileCopy(CPPLibraryPathName & "\gpuapi_multigpucontrol.lib", g_ProjectLocationPath & "\gpuapi_multigpucontrol.lib")
             FileCopy(CPPLibraryPathName & "\gpuapi_dll.h", g_ProjectLocationPath & "\gpuapi_dll.h")
@@ -814,18 +813,18 @@ Partial Public Class CustomSolutionWizard
         StatusText.Text = "Building DLL..."
         ' Make compile line from compile line template.
         If g_DemoMode Then      'Demo, MLP or MLPTD
-            DLLSourceExt = "DemoMLP.cpp"
-            DLLObjExt = "DemoMLP.obj"
-            bbCompFile = "DemoMLP.exp"
-            DLLCompLibFile = "DemoMLP.lib"
+            DLLSourceFile = "DemoMLP.cpp"
+            DLLObjFile = "DemoMLP.obj"
+            DLLExpFile = "DemoMLP.exp"
+            DLLLibFile = "DemoMLP.lib"
         Else
             ' The names are quoted so that breadboard names with spaces survive the command line;
             ' BBName "My Net." gives "My Net.cpp" with the quotes included. Demo builds always use
             ' the fixed DemoMLP names.
-            DLLSourceExt = """" & BBName & "cpp" & """"
-            DLLObjExt = """" & BBName & "obj" & """"
-            bbCompFile = """" & BBName & "exp" & """"
-            DLLCompLibFile = """" & BBName & "lib" & """"
+            DLLSourceFile = """" & BBName & "cpp" & """"
+            DLLObjFile = """" & BBName & "obj" & """"
+            DLLExpFile = """" & BBName & "exp" & """"
+            DLLLibFile = """" & BBName & "lib" & """"
         End If
         ' Version 14 and later build with MSBuild and a copied project shell. The shell chosen
         ' depends on CUDA and on whether the network learns.
@@ -854,58 +853,58 @@ Partial Public Class CustomSolutionWizard
             DriveString = g_ProjectLocationPath.Substring(0, 2)
             myStream.WriteLine(DriveString)
             myStream.WriteLine("cd """ & g_ProjectLocationPath & "\""")
-            ' IIf keeps a leading ";" out of PATH when IncludePath is empty. This PATH applies
+            ' IIf keeps a leading ";" out of PATH when binPath1 is empty. This PATH applies
             ' only for the run of the batch file.
-            myStream.WriteLine("set path=" + IncludePath + IIf(IncludePath = "", "", ";") + MSDevPath + ";" + VCBinPath + ";")
+            myStream.WriteLine("set path=" + binPath1 + IIf(binPath1 = "", "", ";") + binPath2 + ";" + idePath + ";")
             ' /c compiles without linking, and /MD is added when the runtime is linked
             ' dynamically.
             If g_LinkRuntimeDynamically Then
-                inStringExport = " /MD /c "
+                compileSwitches = " /MD /c "
             Else
-                inStringExport = " /c "
+                compileSwitches = " /c "
             End If
             If g_NDMode And g_DeveloperPro Then
-                myStream.WriteLine(CPlusPlusPath & inStringExport & DLLSourceExt & " /I " & IncludePath2 & " /I " & IncludePath3 & " /I " & IncludePath4)
+                myStream.WriteLine(CPlusPlusPath & compileSwitches & DLLSourceFile & " /I " & IncludePath2 & " /I " & IncludePath3 & " /I " & IncludePath4)
             Else
-                myStream.WriteLine(CPlusPlusPath & inStringExport & DLLSourceExt & " /I " & IncludePath2)
+                myStream.WriteLine(CPlusPlusPath & compileSwitches & DLLSourceFile & " /I " & IncludePath2)
             End If
-            myStream.WriteLine(CPlusPlusPath & inStringExport & "recall.cpp /I " & IncludePath2)
+            myStream.WriteLine(CPlusPlusPath & compileSwitches & "recall.cpp /I " & IncludePath2)
             If g_OverallNetworkType = NetworkTypeEnum.ntLearning Then
-                myStream.WriteLine(CPlusPlusPath & inStringExport & "learn.cpp /I " & IncludePath2)
+                myStream.WriteLine(CPlusPlusPath & compileSwitches & "learn.cpp /I " & IncludePath2)
             End If
             If g_NDMode Or g_TSMode Or g_NSForMatlabMode Then
-                myStream.WriteLine(CPlusPlusPath & inStringExport & "network.cpp /I " & IncludePath2)
+                myStream.WriteLine(CPlusPlusPath & compileSwitches & "network.cpp /I " & IncludePath2)
             End If
             If g_NDMode And g_DeveloperPro Then
-                myStream.WriteLine(CPlusPlusPath & inStringExport & "NDCP.cpp /I " & IncludePath2 & " /I " & IncludePath3 & " /I " & IncludePath4)
-                myStream.WriteLine(CPlusPlusPath & inStringExport & "NDRK.cpp /I " & IncludePath2 & " /I " & IncludePath3 & " /I " & IncludePath4)
+                myStream.WriteLine(CPlusPlusPath & compileSwitches & "NDCP.cpp /I " & IncludePath2 & " /I " & IncludePath3 & " /I " & IncludePath4)
+                myStream.WriteLine(CPlusPlusPath & compileSwitches & "NDRK.cpp /I " & IncludePath2 & " /I " & IncludePath3 & " /I " & IncludePath4)
             End If
             LibFiles = """" & g_CSWPath & "\Lib" & """"
             If g_CUDAPro And g_VisualCPPVersion >= 9 Then
-                Library4 = "gpuapi.lib gpuapi_multigpucontrol.lib "
+                gpuLibraries = "gpuapi.lib gpuapi_multigpucontrol.lib "
             Else
-                Library4 = ""
+                gpuLibraries = ""
             End If
             If g_OverallNetworkType = NetworkTypeEnum.ntLearning Then
                 If g_NDMode And g_DeveloperPro Then
-                    ' When Library4 is set it ends with a space, so "/LIBPATH" still starts a new
-                    ' argument whether Library4 is empty or not. LIBC.lib is kept out of this
+                    ' When gpuLibraries is set it ends with a space, so "/LIBPATH" still starts a new
+                    ' argument whether gpuLibraries is empty or not. LIBC.lib is kept out of this
                     ' link.
-                    myStream.WriteLine(LinkPath & " /dll " + DLLObjExt + " recall.obj learn.obj network.obj NDCP.obj NDRK.obj msvc.lib " + Library4 + "spromeps.lib wsock32.lib /LIBPATH:" & LibPath & " /LIBPATH:" & LibPath2 & " /LIBPATH:" & LibPath3 & " /LIBPATH:" & LibFiles & " /NODEFAULTLIB:LIBC.lib")
+                    myStream.WriteLine(LinkPath & " /dll " + DLLObjFile + " recall.obj learn.obj network.obj NDCP.obj NDRK.obj msvc.lib " + gpuLibraries + "spromeps.lib wsock32.lib /LIBPATH:" & LibPath & " /LIBPATH:" & LibPath2 & " /LIBPATH:" & LibPath3 & " /LIBPATH:" & LibFiles & " /NODEFAULTLIB:LIBC.lib")
                 ElseIf g_NDMode Or g_TSMode Or g_NSForMatlabMode Then
-                    myStream.WriteLine(LinkPath & " /dll " + DLLObjExt + " recall.obj learn.obj network.obj msvc.lib " + Library4 + "/LIBPATH:" & LibPath & " /LIBPATH:" & LibFiles)
+                    myStream.WriteLine(LinkPath & " /dll " + DLLObjFile + " recall.obj learn.obj network.obj msvc.lib " + gpuLibraries + "/LIBPATH:" & LibPath & " /LIBPATH:" & LibFiles)
                 Else
-                    myStream.WriteLine(LinkPath & " /dll " + DLLObjExt + " recall.obj learn.obj msvc.lib " + Library4 + "/LIBPATH:" & LibPath & " /LIBPATH:" & LibFiles)
+                    myStream.WriteLine(LinkPath & " /dll " + DLLObjFile + " recall.obj learn.obj msvc.lib " + gpuLibraries + "/LIBPATH:" & LibPath & " /LIBPATH:" & LibFiles)
                 End If
             Else
-                myStream.WriteLine(LinkPath & " /dll " + DLLObjExt + " recall.obj msvc.lib " + Library4 + "/LIBPATH:" & LibPath & " /LIBPATH:" & LibFiles)
+                myStream.WriteLine(LinkPath & " /dll " + DLLObjFile + " recall.obj msvc.lib " + gpuLibraries + "/LIBPATH:" & LibPath & " /LIBPATH:" & LibFiles)
             End If
             ' Cleanup after the link always removes the exp, lib and object files, leaving the
             ' DLL.
             myStream.WriteLine("@echo off")
-            myStream.WriteLine("del " + bbCompFile)
-            myStream.WriteLine("del " + DLLObjExt)
-            myStream.WriteLine("del " + DLLCompLibFile)
+            myStream.WriteLine("del " + DLLExpFile)
+            myStream.WriteLine("del " + DLLObjFile)
+            myStream.WriteLine("del " + DLLLibFile)
             myStream.WriteLine("del recall.obj")
             If g_OverallNetworkType = NetworkTypeEnum.ntLearning Then
                 myStream.WriteLine("del learn.obj")
@@ -933,7 +932,7 @@ Partial Public Class CustomSolutionWizard
                 If Not g_CUDAPro And g_VisualCPPVersion >= 11 Then
                     myStream.WriteLine("del uuid.lib")
                 End If
-                myStream.WriteLine("del " + DLLSourceExt)
+                myStream.WriteLine("del " + DLLSourceFile)
                 myStream.WriteLine("del recall.cpp")
                 myStream.WriteLine("del recall.h")
                 If g_OverallNetworkType = NetworkTypeEnum.ntLearning Then
@@ -964,11 +963,11 @@ Partial Public Class CustomSolutionWizard
             GoTo errhand
         End If
         If MSVCVersion >= 14 Then
-            BatFilePath = """" + g_ProjectLocationPath + "\MSBuild.exe"" """ + g_ProjectLocationPath + "\Win32Project1.sln"""
+            buildCommand = """" + g_ProjectLocationPath + "\MSBuild.exe"" """ + g_ProjectLocationPath + "\Win32Project1.sln"""
         Else
-            BatFilePath = """" + g_ProjectLocationPath + "\build.bat"""
+            buildCommand = """" + g_ProjectLocationPath + "\build.bat"""
         End If
-        If BatFilePath = "" Then
+        If buildCommand = "" Then
             ' After this message execution continues into errhand, so the result is False and the
             ' sources are deleted unless g_LeaveSourceCode is set.
             MsgBox("Path too long.", vbExclamation, APPLICATION_NAME)
@@ -976,9 +975,9 @@ Partial Public Class CustomSolutionWizard
             If Not g_DebugMode Then
                 ' Shell is called with Wait True, so the build has finished and the DLL is
                 ' complete before it is copied below.
-                Shell(BatFilePath, VB.AppWinStyle.MinimizedNoFocus, True)
+                Shell(buildCommand, VB.AppWinStyle.MinimizedNoFocus, True)
             Else
-                Shell(BatFilePath, VB.AppWinStyle.MinimizedNoFocus, True)
+                Shell(buildCommand, VB.AppWinStyle.MinimizedNoFocus, True)
             End If
             If MSVCVersion >= 14 Then
                 ' MSBuild leaves its output in x64\Release\Win32Project1.dll, and it is copied

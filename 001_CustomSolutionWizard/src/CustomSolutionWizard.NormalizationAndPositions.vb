@@ -180,7 +180,6 @@ Partial Public Class CustomSolutionWizard
     End Function
 
     Public Function findEndingCommonRowInArray(ByRef anArray As Object, ByRef startingRow As Integer, ByRef aColumn As Integer) As Integer
-        Dim truthVal As Boolean = True
         Dim commonColumnVal As Double
         Dim N As Integer
 

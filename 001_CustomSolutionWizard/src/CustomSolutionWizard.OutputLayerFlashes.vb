@@ -24,16 +24,16 @@ Partial Public Class CustomSolutionWizard
         outputLayerTransferFunction = tellMeAxonType(OutputAxonName)
         NSBB.Deselect(OutputAxonName)
 
-        Dim tempAxonNames As Object
+        Dim lastNames As Object
         Dim tempGradientSoma As String
-        Dim tempFirstCounterAxonBackprop As Object
-        Dim tempLastCounterAxonBackprop As Object
-        Dim tempFirstCounterAxonName As Object
+        Dim backNextNames As Object
+        Dim backLastNames As Object
+        Dim nextNames As Object
         ' The neighbour lists are read once from the live breadboard. The same lists drive both
         ' the disconnect and the reconnect steps, so the links that are rebuilt match the links
         ' that were removed.
-        tempAxonNames = NSBB.send(OutputAxonName + ".lastName()")
-        tempFirstCounterAxonName = NSBB.send(OutputAxonName + ".nextName()")
+        lastNames = NSBB.send(OutputAxonName + ".lastName()")
+        nextNames = NSBB.send(OutputAxonName + ".nextName()")
 
         ' An empty dual name means there is no backprop layer. Every backprop step below is
         ' guarded by this same test.
@@ -42,12 +42,12 @@ Partial Public Class CustomSolutionWizard
             tempGradientSoma = NSBB.send(OutputAxonBackpropName + ".gradientName()")
         End If
 
-        tempLastCounterAxonBackprop = Nothing
-        tempFirstCounterAxonBackprop = Nothing
+        backLastNames = Nothing
+        backNextNames = Nothing
 
         If OutputAxonBackpropName <> "" Then
-            tempLastCounterAxonBackprop = NSBB.send(OutputAxonBackpropName + ".lastName()")
-            tempFirstCounterAxonBackprop = NSBB.send(OutputAxonBackpropName + ".nextName()")
+            backLastNames = NSBB.send(OutputAxonBackpropName + ".lastName()")
+            backNextNames = NSBB.send(OutputAxonBackpropName + ".nextName()")
         End If
 
         ' These reads are emitted ahead of the delete because the old object cannot be queried
@@ -73,32 +73,32 @@ Partial Public Class CustomSolutionWizard
         SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + vbLf + vbTab + "//Disconnect all the components (axons and backaxons only) connected to outputAxon and outputAxonBackprop" + vbLf + vbTab
         ' Synapse neighbours are left out of removal. Forward neighbours drop the axon as their
         ' last, and the backprop's last neighbours drop it as their next.
-        For i = LBound(tempFirstCounterAxonName) To UBound(tempFirstCounterAxonName)
-            If NSBB.send(tempFirstCounterAxonName(i) & ".isKindOf(""Synapse"")") = False Then
+        For i = LBound(nextNames) To UBound(nextNames)
+            If NSBB.send(nextNames(i) & ".isKindOf(""Synapse"")") = False Then
                 'Selective removeLast
-                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + tempFirstCounterAxonName(i) + "->removeLast(" + OutputAxonName + ");" + vbLf + vbTab
+                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + nextNames(i) + "->removeLast(" + OutputAxonName + ");" + vbLf + vbTab
             End If
         Next i
         If OutputAxonBackpropName <> "" Then
-            For i = LBound(tempLastCounterAxonBackprop) To UBound(tempLastCounterAxonBackprop)
-                If NSBB.send(tempLastCounterAxonBackprop(i) & ".isKindOf(""Synapse"")") = False Then
+            For i = LBound(backLastNames) To UBound(backLastNames)
+                If NSBB.send(backLastNames(i) & ".isKindOf(""Synapse"")") = False Then
                     'Selective removeNext
-                    SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + tempLastCounterAxonBackprop(i) + "->removeNext(" + OutputAxonBackpropName + ", TRUE);" + vbLf + vbTab
+                    SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + backLastNames(i) + "->removeNext(" + OutputAxonBackpropName + ", TRUE);" + vbLf + vbTab
                 End If
             Next i
         End If
 
-        For i = LBound(tempAxonNames) To UBound(tempAxonNames)
-            If NSBB.send(tempAxonNames(i) & ".isKindOf(""Synapse"")") = False Then
+        For i = LBound(lastNames) To UBound(lastNames)
+            If NSBB.send(lastNames(i) & ".isKindOf(""Synapse"")") = False Then
                 'Selective removeNext
-                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + tempAxonNames(i) + "->removeNext(" + OutputAxonName + ", TRUE);" + vbLf + vbTab
+                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + lastNames(i) + "->removeNext(" + OutputAxonName + ", TRUE);" + vbLf + vbTab
             End If
         Next i
         If OutputAxonBackpropName <> "" Then
-            For i = LBound(tempFirstCounterAxonBackprop) To UBound(tempFirstCounterAxonBackprop)
-                If NSBB.send(tempFirstCounterAxonBackprop(i) & ".isKindOf(""Synapse"")") = False Then
+            For i = LBound(backNextNames) To UBound(backNextNames)
+                If NSBB.send(backNextNames(i) & ".isKindOf(""Synapse"")") = False Then
                     'Selective removeLast
-                    SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + tempFirstCounterAxonBackprop(i) + "->removeLast(" + OutputAxonBackpropName + ");" + vbLf + vbTab
+                    SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + backNextNames(i) + "->removeLast(" + OutputAxonBackpropName + ");" + vbLf + vbTab
                 End If
             Next i
         End If
@@ -158,25 +158,25 @@ Partial Public Class CustomSolutionWizard
         ' The new objects start unlinked, so both sides of each link are set: the axon and its
         ' neighbour.
         SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + "//Reconnect all components that were previously connected" + vbLf + vbTab
-        For i = LBound(tempAxonNames) To UBound(tempAxonNames)
-            SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + OutputAxonName + "->setLast(" + tempAxonNames(i) + ");" + vbLf + vbTab
-            SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + tempAxonNames(i) + "->setNext(" + OutputAxonName + ");" + vbLf + vbTab
+        For i = LBound(lastNames) To UBound(lastNames)
+            SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + OutputAxonName + "->setLast(" + lastNames(i) + ");" + vbLf + vbTab
+            SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + lastNames(i) + "->setNext(" + OutputAxonName + ");" + vbLf + vbTab
         Next i
         If OutputAxonBackpropName <> "" Then
-            For i = LBound(tempFirstCounterAxonBackprop) To UBound(tempFirstCounterAxonBackprop)
-                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + OutputAxonBackpropName + "->setNext(" + tempFirstCounterAxonBackprop(i) + ");" + vbLf + vbTab
-                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + tempFirstCounterAxonBackprop(i) + "->setLast(" + OutputAxonBackpropName + ");" + vbLf + vbTab
+            For i = LBound(backNextNames) To UBound(backNextNames)
+                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + OutputAxonBackpropName + "->setNext(" + backNextNames(i) + ");" + vbLf + vbTab
+                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + backNextNames(i) + "->setLast(" + OutputAxonBackpropName + ");" + vbLf + vbTab
             Next i
         End If
 
-        For i = LBound(tempFirstCounterAxonName) To UBound(tempFirstCounterAxonName)
-            SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + OutputAxonName + "->setNext(" + tempFirstCounterAxonName(i) + ");" + vbLf + vbTab
-            SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + tempFirstCounterAxonName(i) + "->setLast(" + OutputAxonName + ");" + vbLf + vbTab
+        For i = LBound(nextNames) To UBound(nextNames)
+            SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + OutputAxonName + "->setNext(" + nextNames(i) + ");" + vbLf + vbTab
+            SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + nextNames(i) + "->setLast(" + OutputAxonName + ");" + vbLf + vbTab
         Next i
         If OutputAxonBackpropName <> "" Then
-            For i = LBound(tempLastCounterAxonBackprop) To UBound(tempLastCounterAxonBackprop)
-                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + OutputAxonBackpropName + "->setLast(" + tempLastCounterAxonBackprop(i) + ");" + vbLf + vbTab
-                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + tempLastCounterAxonBackprop(i) + "->setNext(" + OutputAxonBackpropName + ");" + vbLf + vbTab
+            For i = LBound(backLastNames) To UBound(backLastNames)
+                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + OutputAxonBackpropName + "->setLast(" + backLastNames(i) + ");" + vbLf + vbTab
+                SetOutputLayerTransferFunctionFlashes = SetOutputLayerTransferFunctionFlashes + backLastNames(i) + "->setNext(" + OutputAxonBackpropName + ");" + vbLf + vbTab
             Next i
         End If
         ' The weights are not copied from the old layer. They are always set to mean 0 and

@@ -588,7 +588,7 @@ Partial Public Class CustomSolutionWizard
 
             fileNumber.WriteLine("mynet.bstWtsPathName = '" & Replace(bestWeightsPathName, "'", "''") & "';")
 
-            fileNumber.WriteLine("mynet.epochs = " & CStr(numEpochs) & ";")
+            fileNumber.WriteLine("mynet.epochs = " & numEpochs & ";")
 
             fileNumber.WriteLine("x = load ('" & Replace(projectPath, "'", "''") & "\" & inputsFName & "');")
             fileNumber.WriteLine("y = load ('" & Replace(projectPath, "'", "''") & "\" & desiredsFName & "');")

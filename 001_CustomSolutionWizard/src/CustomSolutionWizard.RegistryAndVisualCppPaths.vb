@@ -69,7 +69,7 @@ ErrorHandlerCheckIfNSIsRunning:
         End If
         If theKey Is Nothing Then
             If local_Machine Then
-                theKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\" + keyName + "", False)
+                theKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\" + keyName, False)
             Else
                 theKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\" + keyName, False)
             End If

@@ -188,12 +188,10 @@ Partial Public Class CustomSolutionWizard
     ''' </summary>
     Public Function getWindowsPath(ByRef returnedWindowsPath As String) As Boolean
         Dim tmpStr As String
-        Dim tmpLong As Long
 
 
         tmpStr = Environment.GetEnvironmentVariable("windir")
-        tmpLong = tmpStr.Length
-        If tmpLong > 0 Then
+        If tmpStr.Length > 0 Then
             returnedWindowsPath = tmpStr
             getWindowsPath = True
         Else
@@ -206,12 +204,10 @@ Partial Public Class CustomSolutionWizard
     ''' </summary>
     Public Function getSystemPath(ByRef returnedSystemPath As String) As Boolean
         Dim tmpStr As String
-        Dim tmpLong As Long
 
         tmpStr = System.Environment.SystemDirectory()
         If tmpStr = "" Then tmpStr = Environ("SystemRoot") & ""
-        tmpLong = tmpStr.Length
-        If tmpLong > 0 Then
+        If tmpStr.Length > 0 Then
             returnedSystemPath = tmpStr
             getSystemPath = True
         Else
@@ -270,15 +266,14 @@ Partial Public Class CustomSolutionWizard
     ''' "1.234,5". A string with no comma is returned unchanged.
     ''' </summary>
     Public Function ConvertCommaToDecimal(ByVal aString As String) As String
-        Dim tmp_long As Long
-        Dim tmp_str As String
+        Dim commaPosition As Long
 
         ' Search for a "," in string
-        tmp_long = InStr(1, aString, ",", CompareMethod.Text)
+        commaPosition = InStr(1, aString, ",", CompareMethod.Text)
         ' in this case aString is a decimal number whose decimal separator is ","
-        If tmp_long > 0 Then
+        If commaPosition > 0 Then
             ' reconstruct the string with "." in place of the ","
-            ConvertCommaToDecimal = aString.Substring(0, tmp_long - 1) & "." & aString.Substring(tmp_long, (Len(aString) - tmp_long))
+            ConvertCommaToDecimal = aString.Substring(0, commaPosition - 1) & "." & aString.Substring(commaPosition, (Len(aString) - commaPosition))
         Else
             ConvertCommaToDecimal = aString
         End If
@@ -290,7 +285,7 @@ Partial Public Class CustomSolutionWizard
     ''' other class name gives -1.
     ''' </summary>
     Public Function tellMeAxonType(ByRef axonName As String) As Integer
-        Dim tmpStr, className As String
+        Dim className As String
         className = NSBB.send(axonName & ".className()")
         Select Case className
             Case "Axon"
@@ -414,12 +409,12 @@ Partial Public Class CustomSolutionWizard
     ''' </summary>
     Public Function initializeHiddenAxonFlashes(ByRef hiddenAxonNumber As Integer, ByRef axonType As Integer, ByRef isDualPresent As Boolean) As String
         Dim axonString, backpropAxonString, tmpStr, dualName As String
-        Dim array As String()
+        Dim hiddenAxonNames As String()
         Dim i As Integer
         tmpStr = ""
 
         'call the ordering function
-        array = getHiddenAxonArrayOrderedByPosition(NSBB)
+        hiddenAxonNames = getHiddenAxonArrayOrderedByPosition(NSBB)
 
         Select Case axonType
             Case 1
@@ -453,9 +448,9 @@ Partial Public Class CustomSolutionWizard
             ' Only the layer at hiddenAxonNumber produces code. An index outside 0 to
             ' NumberOfHiddenLayers-1 yields an empty string.
             If hiddenAxonNumber = i Then
-                tmpStr = tmpStr & "			" & array(i) & " = new " & axonString & ";" & vbLf
+                tmpStr = tmpStr & "			" & hiddenAxonNames(i) & " = new " & axonString & ";" & vbLf
                 If isDualPresent = True Then
-                    dualName = NSBB.send(array(i) & ".dualName()")
+                    dualName = NSBB.send(hiddenAxonNames(i) & ".dualName()")
                     tmpStr = tmpStr & "			" & dualName & " = new " & backpropAxonString & ";" & vbLf
                     ' Unlike the output layer, a plain Axon's dual always has gradients disabled
                     ' here, without any gradient name check.

@@ -25,8 +25,8 @@ Partial Public Class CustomSolutionWizard
 			fs.WriteLine(vbTab & "Public Const DATA_PATH As String = " & Chr(34) & dataPath & Chr(34))
 			fs.WriteLine(vbTab & "Public Const INPUT_FILE_NAME As String = " & Chr(34) & inputDataFName & Chr(34))
 			fs.WriteLine(vbTab & "Public Const DESIRED_FILE_NAME As String = " & Chr(34) & dsrdDataFName & Chr(34))
-			fs.WriteLine(vbTab & "Public Const NUMBER_OF_EXEMPLARS As Long = " & numExemplars & "")
-			fs.WriteLine(vbTab & "Public Const NUMBER_OF_EPOCHS As Long = " & numEpochs & "")
+			fs.WriteLine(vbTab & "Public Const NUMBER_OF_EXEMPLARS As Long = " & numExemplars)
+			fs.WriteLine(vbTab & "Public Const NUMBER_OF_EPOCHS As Long = " & numEpochs)
 			If onlyAllowRecallNetwork Then
 				fs.WriteLine(vbTab & "Public Const RECALL_ONLY_NETWORK As Boolean = True")
 			Else
@@ -241,14 +241,14 @@ importAccessFileFail:
 
 		importCommaDelimFileToAccessTable = True
 
-		On Error GoTo importDelimuFileFail
+		On Error GoTo importDelimFileFail
 
 		' When fieldNames is True, the first row supplies the field names instead of data.
 		Access.DoCmd.TransferText(transfertype:=0, tableName:=tableName, fileName:=dataFileAndPath, hasfieldnames:=fieldNames)
 
 		Exit Function
 
-importDelimuFileFail:
+importDelimFileFail:
 
 		importCommaDelimFileToAccessTable = False
 

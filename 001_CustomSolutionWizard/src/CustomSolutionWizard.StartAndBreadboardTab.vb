@@ -423,8 +423,6 @@ Partial Public Class CustomSolutionWizard
 
         If CheckForComponent = "multiples" Or CheckForComponent = "none" Then
             CheckForComponent = ""
-        Else
-            CheckForComponent = CheckForComponent
         End If
     End Function
 

@@ -272,7 +272,7 @@ cleanExit:
         If visualCPPPath = "" Then
             ' An empty value means the VC7 product folder is not registered, and the function
             ' fails before any output is assigned.
-            productDir = (getRegistryStringValue(True, "Microsoft\VisualStudio\7.0\Setup\VC", "ProductDir"))
+            productDir = getRegistryStringValue(True, "Microsoft\VisualStudio\7.0\Setup\VC", "ProductDir")
             If productDir = "" Then
                 getVisualCPP7Paths = False
                 version = -1
