@@ -89,19 +89,19 @@ Public Class clsNDOnlineContent
             Get
                 If (m_BuildID > 0) Then
                     BuildName = ""
-                    Dim i1 As Integer = 0
-                    Dim i2 As Integer = Math.Abs(m_BuildID)
-                    While (i2 > 0)
-                        i1 = i1 + 1
+                    Dim digitCount As Integer = 0
+                    Dim remainingBuildID As Integer = Math.Abs(m_BuildID)
+                    While (remainingBuildID > 0)
+                        digitCount = digitCount + 1
                         If (BuildName <> "") Then
                             BuildName = "." & BuildName
                         End If
-                        If (i1 >= 4) Then
-                            BuildName = CStr(i2) & BuildName
-                            i2 = 0
+                        If (digitCount >= 4) Then
+                            BuildName = CStr(remainingBuildID) & BuildName
+                            remainingBuildID = 0
                         Else
-                            BuildName = CStr(i2 Mod 10) & BuildName
-                            i2 = Math.Floor(i2 / 10)
+                            BuildName = CStr(remainingBuildID Mod 10) & BuildName
+                            remainingBuildID = Math.Floor(remainingBuildID / 10)
                         End If
                     End While
                     BuildName = "Version " & BuildName
@@ -438,7 +438,6 @@ Public Class clsNDOnlineContent
     Private Function DownloadXMLFile() As Boolean
 
         Dim returnValue As Boolean
-        Dim uri As Uri
         returnValue = True
 
         m_LastErrorMessage = ""
@@ -451,9 +450,8 @@ Public Class clsNDOnlineContent
             '  Download file from the server.
 
             m_DownloadClient = New clsNDWebClient()
-            uri = New Uri(m_XMLFile_URL)
             m_Status = OnlineContentStatusEnum.Processing_FileRequested
-            m_DownloadClient.DownloadFileAsync(uri, m_XMLFile_LocalPath)
+            m_DownloadClient.DownloadFileAsync(New Uri(m_XMLFile_URL), m_XMLFile_LocalPath)
             returnValue = False
             ' Set even though the request is still pending, so a non-empty message here does not
             ' always mean a failure.
@@ -542,7 +540,7 @@ Public Class clsNDOnlineContent
         If (m_Context_ProductID <= 0) Then
             returnValue = False
             m_LastErrorMessage = "Context product ID unset."
-        ElseIf (modNDFileSystem.FileSystem_FileExists(m_XMLFile_LocalPath, False, 10, 1.0F, True)) Then
+        ElseIf (modNDFileSystem.FileSystem_FileExists(m_XMLFile_LocalPath, False, MAX_ATTEMPTS_ONEMINUTEMAX, BASEDELAY_IN_SECONDS_ONEMINUTEMAX, True)) Then
             document = New Xml.XmlDocument()
             ' No resolver, so the loader does not fetch external DTDs or entities.
             document.XmlResolver = Nothing
@@ -622,7 +620,7 @@ Public Class clsNDOnlineContent
         vbi.m_VersionID = versionID
         vbi.m_BuildID = XML_GetValueAsInteger(buildNode, NDOC_XML_BUILD_BUILDID, 0)
         vbi.m_BetaVersion = XML_GetValueAsInteger(buildNode, NDOC_XML_BUILD_BETAVERSION, 0)
-        vbi.m_Date = XML_GetValueAsDate(buildNode, NDOC_XML_CONTENT_DATE, True)
+        vbi.m_Date = XML_GetValueAsDate(buildNode, NDOC_XML_BUILD_DATE, True)
         m_VersionBuildInformationList.Add(vbi)
 
         ParseXMLFile_BuildNode = returnValue

@@ -3,7 +3,7 @@ Friend Class clsNDWebClient
 
     Private m_TimeoutInMilliseconds As Integer = 0
     Private m_DownloadCompleted As Boolean = False
-    Private m_RequestStartUTCTime As DateTime = New DateTime(1899, 12, 30)
+    Private m_RequestStartUTCTime As DateTime = DATE_ZERO
 
     Public Sub New()
         MyBase.New()
@@ -22,7 +22,7 @@ Friend Class clsNDWebClient
 
     Public ReadOnly Property ElapsedTimeInMilliseconds() As Integer
         Get
-            If (m_RequestStartUTCTime <> New DateTime(1899, 12, 30)) Then
+            If (m_RequestStartUTCTime <> DATE_ZERO) Then
                 Dim timeSpan As TimeSpan = DateTime.UtcNow.Subtract(m_RequestStartUTCTime)
                 Return CInt(timeSpan.TotalMilliseconds)
             Else
@@ -33,7 +33,7 @@ Friend Class clsNDWebClient
 
     Public Property Timeout() As Integer
         Get
-            Return CInt(m_TimeoutInMilliseconds)
+            Return m_TimeoutInMilliseconds
         End Get
         Set(ByVal Value As Integer)
             m_TimeoutInMilliseconds = Value
@@ -49,7 +49,7 @@ Friend Class clsNDWebClient
         Return objWebRequest
     End Function
 
-    Private Sub WebClientEx_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles Me.DownloadFileCompleted
+    Private Sub clsNDWebClient_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles Me.DownloadFileCompleted
         m_DownloadCompleted = True
     End Sub
 

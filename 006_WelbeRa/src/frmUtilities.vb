@@ -31,7 +31,7 @@ Friend Class frmUtilities : Inherits frmNDDropShadowForm
 
     Private Sub frmUtilities_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         'Check if bit mode copy file exists, if not, disable bit level options
-        If modNDFileSystem.FileSystem_FileExists(modNDFileSystem.FileSystem_PathNameOfFileInFolder(modNDFileSystem.FileSystem_LocalPath(True), PROGRAM_COPYBITLEVEL), False, 10, 1.0F, True) = False Then
+        If modNDFileSystem.FileSystem_FileExists(modNDFileSystem.FileSystem_PathNameOfFileInFolder(modNDFileSystem.FileSystem_LocalPath(True), PROGRAM_COPYBITLEVEL), False, MAX_ATTEMPTS_ONEMINUTEMAX, BASEDELAY_IN_SECONDS_ONEMINUTEMAX, True) = False Then
             Me.lblSw32Lib.Visible = False
             Me.lblSw64Lib.Visible = False
         End If
@@ -92,12 +92,12 @@ Friend Class frmUtilities : Inherits frmNDDropShadowForm
         ' regExists separates "none found" from "failed".
         Dim regExists As Boolean = False
         Dim nativeErr As String = ""
-        Dim native32Err As String = ""
+        Dim bit32Err As String = ""
         Dim nativeReg As Boolean = True
         Dim bit32Reg As Boolean = True
 
 
-        If modNDFileSystem.FileSystem_FileExists(nativePath, False, 10, 1.0F, True) Then
+        If modNDFileSystem.FileSystem_FileExists(nativePath, False, MAX_ATTEMPTS_ONEMINUTEMAX, BASEDELAY_IN_SECONDS_ONEMINUTEMAX, True) Then
             regExists = True
             If modNDFileSystem.FileSystem_RegisterDLL(nativePath, nativeErr, True, False) = False Then
                 nativeReg = False
@@ -107,15 +107,15 @@ Friend Class frmUtilities : Inherits frmNDDropShadowForm
             End If
         End If
         ' The 32-bit copy is tried only when both the SysWow64 DLL and the 32-bit regsvr exist.
-        If modNDFileSystem.FileSystem_FileExists(path32On64, False, 10, 1.0F, True) AndAlso modNDFileSystem.FileSystem_FileExists(modNDFileSystem.FileSystem_RegsvrPath(True), False, 10, 1.0F, True) Then
+        If modNDFileSystem.FileSystem_FileExists(path32On64, False, MAX_ATTEMPTS_ONEMINUTEMAX, BASEDELAY_IN_SECONDS_ONEMINUTEMAX, True) AndAlso modNDFileSystem.FileSystem_FileExists(modNDFileSystem.FileSystem_RegsvrPath(True), False, MAX_ATTEMPTS_ONEMINUTEMAX, BASEDELAY_IN_SECONDS_ONEMINUTEMAX, True) Then
             regExists = True
-            If modNDFileSystem.FileSystem_RegisterDLL(path32On64, native32Err, True, True) = False Then
+            If modNDFileSystem.FileSystem_RegisterDLL(path32On64, bit32Err, True, True) = False Then
                 bit32Reg = False
-                If native32Err <> "" Then
-                    native32Err = "32-Bit: " & native32Err
+                If bit32Err <> "" Then
+                    bit32Err = "32-Bit: " & bit32Err
                     ' Both errors are collected in nativeErr, one per line.
                     If nativeErr <> "" Then nativeErr &= vbCrLf
-                    nativeErr &= native32Err
+                    nativeErr &= bit32Err
                 End If
             End If
         End If
@@ -125,8 +125,7 @@ Friend Class frmUtilities : Inherits frmNDDropShadowForm
         If regExists = False Then
             MsgBox("CaldeNex Object Library DLLs not found in:" & vbCrLf & nativePath & vbCrLf & path32On64 & vbCrLf & vbCrLf & "Please reinstall the software or contact technical support.", MsgBoxStyle.Exclamation, "COM Object Not Found")
         ElseIf nativeReg = False OrElse bit32Reg = False Then
-            Dim err As String = nativeErr
-            MsgBox("CaldeNex Object Library registration failed." & vbCrLf & err & vbCrLf & vbCrLf & "Please reinstall the software or contact technical support.", MsgBoxStyle.Exclamation, "Error Registering COM Objects")
+            MsgBox("CaldeNex Object Library registration failed." & vbCrLf & nativeErr & vbCrLf & vbCrLf & "Please reinstall the software or contact technical support.", MsgBoxStyle.Exclamation, "Error Registering COM Objects")
         Else
             MsgBox("CaldeNex Object Library registration successful.", MsgBoxStyle.Information, "Registration Successful")
         End If

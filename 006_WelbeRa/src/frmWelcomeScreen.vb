@@ -213,7 +213,7 @@ Public Class frmWelcomeScreen
             ' Infinity button then offers the web page instead of a launch.
             m_InfinityPath = GetSetting(NSINFINITY_PROGRAM_NAME, NSINFINITY_REGISTRY_SETTINGS, NSINFINITY_REGISTRYSETTING_APPLICATION_PATH, "")
             If m_InfinityPath <> "" Then
-                If Not (FileSystem_FileExists(m_InfinityPath, False, 10, 1.0F, True)) Then
+                If Not (FileSystem_FileExists(m_InfinityPath, False, MAX_ATTEMPTS_ONEMINUTEMAX, BASEDELAY_IN_SECONDS_ONEMINUTEMAX, True)) Then
                     m_InfinityPath = ""
                 End If
             End If
@@ -840,15 +840,14 @@ Public Class frmWelcomeScreen
 #Region "Section One - Changes"
     Private Sub btnNS4XL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNS4XL.Click
         Dim ExcelAppPath As String
-        Dim ExecProgramID As Integer
 
         ExcelAppPath = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "Excel", "NSForExcel.exe")
 
-        If FileSystem_FileExists(ExcelAppPath, False, 10, 1.0F, True) Then
+        If FileSystem_FileExists(ExcelAppPath, False, MAX_ATTEMPTS_ONEMINUTEMAX, BASEDELAY_IN_SECONDS_ONEMINUTEMAX, True) Then
             ' Shell returns at once because Wait is False. The launcher closes only when the file
             ' exists; if it is missing, the click does nothing and the form stays open. The
             ' returned process ID is not used.
-            ExecProgramID = Shell(ExcelAppPath, AppWinStyle.NormalFocus, False, -1)
+            Shell(ExcelAppPath, AppWinStyle.NormalFocus, False, -1)
             Me.Close()
         End If
     End Sub
@@ -874,13 +873,12 @@ Public Class frmWelcomeScreen
 
     Private Sub btnNeuralExpert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNeuralExpert.Click
         Dim AppPath As String
-        Dim ProgramID As Integer
 
 
         AppPath = My.Application.Info.DirectoryPath + "\Wizards\NeuralExpert\NeuralExpert.exe"
 
-        If FileSystem_FileExists(AppPath, False, 10, 1.0F, True) Then
-            ProgramID = Shell(AppPath, AppWinStyle.NormalFocus, False, -1)
+        If FileSystem_FileExists(AppPath, False, MAX_ATTEMPTS_ONEMINUTEMAX, BASEDELAY_IN_SECONDS_ONEMINUTEMAX, True) Then
+            Shell(AppPath, AppWinStyle.NormalFocus, False, -1)
             Me.Close()
         End If
 
@@ -888,13 +886,12 @@ Public Class frmWelcomeScreen
 
     Private Sub btnNeuralBuilder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNeuralBuilder.Click
         Dim AppPath As String
-        Dim ProgramID As Integer
 
 
         AppPath = My.Application.Info.DirectoryPath + "\Wizards\NeuralBuilder\NeuralBuilder.exe"
 
-        If FileSystem_FileExists(AppPath, False, 10, 1.0F, True) Then
-            ProgramID = Shell(AppPath, AppWinStyle.NormalFocus, False, -1)
+        If FileSystem_FileExists(AppPath, False, MAX_ATTEMPTS_ONEMINUTEMAX, BASEDELAY_IN_SECONDS_ONEMINUTEMAX, True) Then
+            Shell(AppPath, AppWinStyle.NormalFocus, False, -1)
             Me.Close()
         End If
 
@@ -902,13 +899,12 @@ Public Class frmWelcomeScreen
 
     Private Sub btnCaldeNex_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCaldeNex.Click
         Dim NSAppPath As String
-        Dim NSExecProgramID As Integer
 
 
         NSAppPath = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "CaldeNex.exe")
 
-        If FileSystem_FileExists(NSAppPath, False, 10, 1.0F, True) Then
-            NSExecProgramID = Shell(NSAppPath, AppWinStyle.NormalFocus, False, -1)
+        If FileSystem_FileExists(NSAppPath, False, MAX_ATTEMPTS_ONEMINUTEMAX, BASEDELAY_IN_SECONDS_ONEMINUTEMAX, True) Then
+            Shell(NSAppPath, AppWinStyle.NormalFocus, False, -1)
             Me.Close()
         End If
     End Sub
@@ -917,42 +913,33 @@ Public Class frmWelcomeScreen
 
 #Region "Resources Event Handlers"
     Private Sub lblHelpDoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblHelpDoc.Click
-        Dim NSWebsite As String
-
         If m_ProspectStateFlags <> WelbeRa.FailedProspectStateFlags.None Then
             m_ProspectStateFlags = m_ProspectStateFlags Or _
                 WelbeRa.FailedProspectStateFlags.AccessedExternalContent
         End If
 
-        NSWebsite = URL_HELP
-        ' FileSystem_DisplayURLInBrowser opens it in the default browser. URL_HELP and URL_TUTORIALS
-        ' hold the same address.
-        FileSystem_DisplayURLInBrowser(NSWebsite, True)
+        ' FileSystem_DisplayURLInBrowser opens URL_HELP in the default browser. URL_HELP and
+        ' URL_TUTORIALS hold the same address.
+        FileSystem_DisplayURLInBrowser(URL_HELP, True)
 
     End Sub
 
     Private Sub lblOnlineTut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblOnlineTut.Click
-        Dim NSWebsite As String
-
         If m_ProspectStateFlags <> WelbeRa.FailedProspectStateFlags.None Then
             m_ProspectStateFlags = m_ProspectStateFlags Or _
                 WelbeRa.FailedProspectStateFlags.AccessedExternalContent
         End If
 
-        NSWebsite = URL_TUTORIALS
-        FileSystem_DisplayURLInBrowser(NSWebsite, True)
+        FileSystem_DisplayURLInBrowser(URL_TUTORIALS, True)
     End Sub
 
     Private Sub lblTechSupport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblTechSupport.Click
-        Dim NSWebsite As String
-
         If m_ProspectStateFlags <> WelbeRa.FailedProspectStateFlags.None Then
             m_ProspectStateFlags = m_ProspectStateFlags Or _
                 WelbeRa.FailedProspectStateFlags.AccessedExternalContent
         End If
 
-        NSWebsite = URL_SUPPORT
-        FileSystem_DisplayURLInBrowser(NSWebsite, True)
+        FileSystem_DisplayURLInBrowser(URL_SUPPORT, True)
     End Sub
 
     Private Sub lblUtilities_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblUtilities.Click
@@ -1280,7 +1267,7 @@ Public Class frmWelcomeScreen
 
         Dim registry As New clsNDRegistry
         registry.ReadValue(clsNDRegistry.HKeyFromEnum( _
-            clsNDRegistry.RegistryKeyEnum.CurrentUser), _
+            REGISTRY_KEY_USEROPTIONS), _
             REGISTRY_SUBKEY_USEROPTIONS, _
             REGISTRY_SUBKEY_USEROPTIONS_NSINITIALLAUNCH, _
             readValue, _
@@ -1289,7 +1276,7 @@ Public Class frmWelcomeScreen
 
         If readValue = "" Then
             exeFile = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "CaldeNex.exe")
-            If FileSystem_FileExists(exeFile, False, 10, 1.0F, True) Then
+            If FileSystem_FileExists(exeFile, False, MAX_ATTEMPTS_ONEMINUTEMAX, BASEDELAY_IN_SECONDS_ONEMINUTEMAX, True) Then
 
                 'Launches NS dde to create the NS Leads xml file in the appdata folder.
                 If Not FileSystem_ExecuteCommand(exeFile, "/dde", errorMessage, False, True) Then
@@ -1302,7 +1289,7 @@ Public Class frmWelcomeScreen
             If returnValue Then
                 readValue = "1"
                 registry.WriteValue(clsNDRegistry.HKeyFromEnum( _
-                    clsNDRegistry.RegistryKeyEnum.CurrentUser), _
+                    REGISTRY_KEY_USEROPTIONS), _
                     REGISTRY_SUBKEY_USEROPTIONS, _
                     REGISTRY_SUBKEY_USEROPTIONS_NSINITIALLAUNCH, _
                     readValue, _

@@ -527,7 +527,6 @@ Module modNDFileSystem
 
         Dim exitCode As Integer
         Dim process As System.Diagnostics.Process = Nothing
-        Dim processID As Integer
         Dim processInfo As System.Diagnostics.ProcessStartInfo
         Try
             processInfo = New System.Diagnostics.ProcessStartInfo
@@ -546,7 +545,6 @@ Module modNDFileSystem
             processInfo.Arguments = arguments
 
             process = System.Diagnostics.Process.Start(processInfo)
-            processID = process.Id
 
             ' Blocks with no timeout until the command ends. A command that waits for input hangs
             ' the caller.
@@ -886,7 +884,7 @@ Module modNDFileSystem
 
         Dim dirinfo As New IO.DirectoryInfo(dirPath)
 
-        returnDate = Date.FromOADate(0)
+        returnDate = DATE_ZERO
 
         Dim fileObj As IO.FileInfo
         Dim dirObj As IO.DirectoryInfo
@@ -916,7 +914,7 @@ Module modNDFileSystem
         Catch ex As Exception
             ' An exception at this level discards the dates already found here and in subfolders.
             ' An exception inside a subfolder's call only zeroes that subtree.
-            returnDate = Date.FromOADate(0)
+            returnDate = DATE_ZERO
 
         End Try
 
@@ -1043,7 +1041,6 @@ Module modNDFileSystem
         ' Maps a network drive using the net command
 
         Dim net_string As String
-        Dim returnValue As Boolean = True
 
         ' Builds "USE T: "share" [password /USER:user]". The password is sent only when a username
         ' is given. driveLetter is passed without a colon.
@@ -1052,9 +1049,7 @@ Module modNDFileSystem
         If username <> "" Then _
             net_string &= " " & password & " /USER:" & username
 
-        returnValue = FileSystem_ExecuteCommand("NET", net_string)
-
-        Return returnValue
+        Return FileSystem_ExecuteCommand("NET", net_string)
 
     End Function
     Public Function FileSystem_NetworkNameOfPath(ByVal dirPath As String) As String
@@ -1107,12 +1102,12 @@ Module modNDFileSystem
     Public Function FileSystem_ProgramLocation() As String
         ' Gets the assembly information object for this 
         ' executing piece of code.
-        Dim appAsmbly As System.Reflection.Assembly =
+        Dim executingAssembly As System.Reflection.Assembly =
           System.Reflection.Assembly.GetExecutingAssembly()
         ' Get the location of this assembly or called executing code.
         ' Return only the directory the executing code is in.
-        Return appAsmbly.Location.Substring(0,
-                 InStrRev(appAsmbly.Location, "\"))
+        Return executingAssembly.Location.Substring(0,
+                 InStrRev(executingAssembly.Location, "\"))
     End Function
     Public Function FileSystem_RegisterDLL(ByVal dllPath As String,
                                            ByRef errorMessage As String,
@@ -1155,7 +1150,7 @@ Module modNDFileSystem
     Public Function FileSystem_RegsvrPath(Optional ByVal for32BitDLL As Boolean = False) As String
 
         Dim sysdrive As String
-        Dim WINSYS_FOLDER As String
+        Dim regsvrPath As String
 
         sysdrive = System.Environment.GetEnvironmentVariable("SystemDrive")
 
@@ -1164,20 +1159,20 @@ Module modNDFileSystem
         If for32BitDLL AndAlso
             FileSystem_FolderExists(sysdrive & "\WINDOWS\SysWOW64",
                                     ignoreStop:=True) Then
-            WINSYS_FOLDER = sysdrive & "\WINDOWS\SysWOW64\"
+            regsvrPath = sysdrive & "\WINDOWS\SysWOW64\"
 
         ElseIf for32BitDLL AndAlso
             FileSystem_FolderExists(sysdrive & "\WINNT",
                                     ignoreStop:=True) Then
-            WINSYS_FOLDER = sysdrive & "\WINNT\System32\"
+            regsvrPath = sysdrive & "\WINNT\System32\"
 
         Else
-            WINSYS_FOLDER = sysdrive & "\WINDOWS\System32\"
+            regsvrPath = sysdrive & "\WINDOWS\System32\"
 
         End If
-        WINSYS_FOLDER &= "REGSVR32.EXE"
+        regsvrPath &= "REGSVR32.EXE"
 
-        Return WINSYS_FOLDER
+        Return regsvrPath
 
     End Function
 
@@ -1260,8 +1255,8 @@ Module modNDFileSystem
             Try
                 Rename(fromName, toName)
                 returnValue = True
-            Catch alreadyexistsex As Exception
-                errorMessage = "Rename exception: " & alreadyexistsex.Message
+            Catch ex As Exception
+                errorMessage = "Rename exception: " & ex.Message
             End Try
 
         End If
@@ -1282,8 +1277,8 @@ Module modNDFileSystem
             Try
                 System.IO.Directory.Move(fromName, toName)
                 returnValue = True
-            Catch alreadyexistsex As Exception
-                errorMessage = "Rename exception: " & alreadyexistsex.Message
+            Catch ex As Exception
+                errorMessage = "Rename exception: " & ex.Message
             End Try
 
         End If
@@ -1299,14 +1294,11 @@ Module modNDFileSystem
         ' Maps a network drive using the net command and a share-creds pair.
 
         Dim net_string As String
-        Dim returnValue As Boolean = True
 
         ' The password and username always go on the command line, even when they are empty.
         net_string = "USE " & """" & shareName & """" & " " & password & " /USER:" & username
 
-        returnValue = FileSystem_ExecuteCommand("NET", net_string)
-
-        Return returnValue
+        Return FileSystem_ExecuteCommand("NET", net_string)
 
     End Function
 
@@ -1319,14 +1311,14 @@ Module modNDFileSystem
             ' attribute already had the requested value.
             If FileSystem_FileExists(filePath) Then
 
-                Dim filAsc As New System.IO.FileInfo(filePath)
+                Dim fileInformation As New System.IO.FileInfo(filePath)
                 If readOnlyValue Then
-                    If Not (filAsc.Attributes And System.IO.FileAttributes.ReadOnly) Then
-                        filAsc.Attributes = filAsc.Attributes Or System.IO.FileAttributes.ReadOnly
+                    If Not (fileInformation.Attributes And System.IO.FileAttributes.ReadOnly) Then
+                        fileInformation.Attributes = fileInformation.Attributes Or System.IO.FileAttributes.ReadOnly
                     End If
                 Else
-                    If filAsc.Attributes And System.IO.FileAttributes.ReadOnly Then
-                        filAsc.Attributes = filAsc.Attributes And Not System.IO.FileAttributes.ReadOnly
+                    If fileInformation.Attributes And System.IO.FileAttributes.ReadOnly Then
+                        fileInformation.Attributes = fileInformation.Attributes And Not System.IO.FileAttributes.ReadOnly
                     End If
                 End If
             Else
@@ -1512,15 +1504,12 @@ Module modNDFileSystem
         ' Unmaps a network drive using the net command
 
         Dim net_string As String
-        Dim returnValue As Boolean = True
 
         ' /y answers the confirmation prompt, so the command does not wait for input when open
         ' files are on the drive.
         net_string = "USE " & driveLetter & ": /DELETE /y"
 
-        returnValue = FileSystem_ExecuteCommand("NET", net_string)
-
-        Return returnValue
+        Return FileSystem_ExecuteCommand("NET", net_string)
 
     End Function
 
@@ -1538,7 +1527,7 @@ Module modNDFileSystem
             objWriter = New IO.StreamWriter(fileName)
 
             ' Output headers.
-            Dim strCsv As String = ""
+            Dim separator As String = ""
             Dim strValue As New Text.StringBuilder
 
             For Each column As DataColumn In dtable.Columns
@@ -1549,15 +1538,15 @@ Module modNDFileSystem
                     fixedColName = fixedColName.Replace(",", "_")
                 End If
 
-                strValue.Append(strCsv).Append("""" & fixedColName & """")
-                strCsv = ","
+                strValue.Append(separator).Append("""" & fixedColName & """")
+                separator = ","
             Next
 
             objWriter.WriteLine(strValue.ToString())
 
             ' Output data.
             For Each subject As DataRow In dtable.Rows
-                strCsv = ""
+                separator = ""
                 strValue = New Text.StringBuilder
 
                 ' Proceed through each column for the row to put it in the properly formatted CSV string.
@@ -1565,14 +1554,14 @@ Module modNDFileSystem
                     If convertBooleansToNumbers AndAlso column.DataType Is Type.GetType("System.Boolean") Then
                         ' Booleans are written as -1 and 0. A DBNull in a Boolean column throws,
                         ' leaving a partial file and a False result.
-                        strValue.Append(strCsv).Append(IIf(CBool(subject.Item(column.ColumnName)), -1, 0))
+                        strValue.Append(separator).Append(IIf(CBool(subject.Item(column.ColumnName)), -1, 0))
                     Else
                         ' Other values are written as their default string form, quoted only when
                         ' they contain a comma, quote or line break.
                         ' DBNull writes as an empty field.
-                        strValue.Append(strCsv).Append(FileSystem_CsvField(subject.Item(column.ColumnName).ToString()))
+                        strValue.Append(separator).Append(FileSystem_CsvField(subject.Item(column.ColumnName).ToString()))
                     End If
-                    strCsv = ","
+                    separator = ","
                 Next
 
                 objWriter.WriteLine(strValue.ToString())

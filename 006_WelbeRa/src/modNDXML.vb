@@ -316,7 +316,7 @@ Module modNDXML
                 nodeValue = Double.Parse(nodeChild.InnerText, Globalization.CultureInfo.InvariantCulture)
                 If Math.Round(nodeValue, COMPARE_DOUBLE_DECIMALS) = Math.Round(value, COMPARE_DOUBLE_DECIMALS) Then
                     nodeValuesMatch = True
-                ElseIf allowScaling > 0 AndAlso Math.Round(nodeValue, COMPARE_DOUBLE_DECIMALS) = Math.Round(value / CDbl(allowScaling), COMPARE_DOUBLE_DECIMALS) Then
+                ElseIf allowScaling > 0 AndAlso Math.Round(nodeValue, COMPARE_DOUBLE_DECIMALS) = Math.Round(value / allowScaling, COMPARE_DOUBLE_DECIMALS) Then
                     nodeValuesMatch = True
                 Else
                     allValuesMatch = False
@@ -401,7 +401,7 @@ Module modNDXML
             nodeChild = node(name)
             If Not nodeChild Is Nothing Then
                 nodeFound = True
-                nodeValue = CStr(nodeChild.InnerText)
+                nodeValue = nodeChild.InnerText
                 ' VB string comparison treats Nothing and an empty string as equal, so a Nothing
                 ' value matches an empty server element.
                 If nodeValue = value Then
