@@ -50,11 +50,9 @@ Public Class frmLicenseFolderCreator
         'The function fallback in case of an error returns "Everyone".
 
         Try
-            Dim everyoneAccount As NTAccount
             ' Translating the SID gives the group's name as Windows knows it locally, so the
             ' icacls grant still matches on systems where "Everyone" is named differently.
-            everyoneAccount = New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing).Translate(Type.GetType("System.Security.Principal.NTAccount"))
-            Return everyoneAccount.ToString
+            Return New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing).Translate(GetType(NTAccount)).ToString
         Catch ex As Exception
             'Case of an error or situation in which there is no everyone group such as Windows Server workgroup
             Return ("Everyone")
@@ -92,7 +90,6 @@ Public Class frmLicenseFolderCreator
             End If
             startInfo.Arguments = arguments
             Dim proc As System.Diagnostics.Process = Process.Start(startInfo)
-            Dim processID As Integer = proc.Id
             proc.WaitForExit()
             ' After WaitForExit HasExited is True, so -1 remains only if the process never ran to
             ' an exit code.
@@ -121,7 +118,6 @@ Public Class frmLicenseFolderCreator
 
         Dim result As Boolean = False
         Dim errorMessage As String
-        Dim isParent As Boolean
         Dim parentPath As String
 
         ' An empty path returns False without touching the file system. This also guards the
@@ -135,7 +131,6 @@ Public Class frmLicenseFolderCreator
 
             errorMessage = ""
             parentPath = ""
-            isParent = False
             Try
                 ' An exception here leaves result False, so the folder is then treated as missing
                 ' and creation is attempted.
@@ -158,7 +153,6 @@ Public Class frmLicenseFolderCreator
                     End Try
                 Else
                     errorMessage = "Could not access parent directory."
-                    isParent = True
                 End If
             End If
         End If

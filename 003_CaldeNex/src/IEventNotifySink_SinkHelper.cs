@@ -6,19 +6,19 @@ namespace CaldeNex
     public sealed class IEventNotifySink_SinkHelper : IEventNotifySink
     {
         public int m_dwCookie;
-        public void RunComplete(bool a)
+        public void RunComplete(bool stoppedByUser)
         {
             if (this.m_RunCompleteDelegate != null)
             {
-                this.m_RunCompleteDelegate(a);
+                this.m_RunCompleteDelegate(stoppedByUser);
             }
         }
 
-        public void SimulationStatus(int a, int b, int c, int d)
+        public void SimulationStatus(int generationCounter, int evaluationCounter, int epochCounter, int exemplarCounter)
         {
             if (this.m_SimulationStatusDelegate != null)
             {
-                this.m_SimulationStatusDelegate(a, b, c, d);
+                this.m_SimulationStatusDelegate(generationCounter, evaluationCounter, epochCounter, exemplarCounter);
             }
         }
 

@@ -40,8 +40,6 @@ Module mainModule
                 oAddIn.Installed = True
             End If
 
-            oAddInName = CStr(oAddIn.Name)
-            oAddInName = oAddInName.ToUpper()
             If oAddInName = "ATPVBAEN.XLAM" Then
                 oAddIn.Installed = True
             End If
@@ -148,11 +146,11 @@ CreateObjectException:
 
     Function CheckIfAddInIsAdded(ByRef addInName As String) As Boolean
         ' returns true if the specified Add-In is added
-        Dim oAddIn As String
+        Dim addInFullName As String
 
         On Error Resume Next
         ' Only whether Item raises an error matters here. A name missing from AddIns gives False.
-        oAddIn = g_ExcelApp.AddIns.Item(addInName).Name
+        addInFullName = g_ExcelApp.AddIns.Item(addInName).Name
         ' Handle exception here
         If Err.Number() <> 0 Then
             CheckIfAddInIsAdded = False
@@ -167,12 +165,12 @@ CreateObjectException:
 
     Function CheckIfAddInIsOpen(ByRef addInName As String) As Boolean
         ' returns true if the specified Add-In is Open
-        Dim oAddIn As Object
+        Dim addInWorkbook As Object
 
         On Error Resume Next
         ' Counts as open only when a workbook with the add-in's name exists. An unknown add-in or
         ' no such workbook gives False.
-        oAddIn = g_ExcelApp.Workbooks.Item(g_ExcelApp.AddIns.Item(addInName).Name)
+        addInWorkbook = g_ExcelApp.Workbooks.Item(g_ExcelApp.AddIns.Item(addInName).Name)
         If Err.Number() <> 0 Then
             CheckIfAddInIsOpen = False
         Else
