@@ -169,9 +169,9 @@ namespace CaldeNexHost
             Match m = Command.Match(method);
             if (!m.Success) throw new ArgumentException("Not a command: " + method);
             Component c = Named(m.Groups["c"].Value);
-            string name = m.Groups["m"].Value;
+            string methodName = m.Groups["m"].Value;
             List<string> args = Arguments(m.Groups["a"].Value);
-            switch (name)
+            switch (methodName)
             {
                 case "isKindOf": return c.Is(args[0]);
                 case "className": return c.ClassName;
@@ -182,16 +182,16 @@ namespace CaldeNexHost
                 case "saveStreamAsASCII": return SaveStream(c, args[0], args[2] == "TRUE", args[3] == "TRUE");
                 case "run": Run(c); return true;
             }
-            string key = args.Count == 0 ? name : name + "(" + string.Join(",", args) + ")";
+            string key = args.Count == 0 ? methodName : methodName + "(" + string.Join(",", args) + ")";
             string value = c.Get(key);
             if (value != null) return Value(value);
-            if (name.StartsWith("set") && name.Length > 3 && args.Count == 1)
+            if (methodName.StartsWith("set") && methodName.Length > 3 && args.Count == 1)
             {
-                c.Values[char.ToLowerInvariant(name[3]) + name.Substring(4)] = args[0];
+                c.Values[char.ToLowerInvariant(methodName[3]) + methodName.Substring(4)] = args[0];
                 modified = true;
                 return null;
             }
-            switch (name)
+            switch (methodName)
             {
                 case "flashEnabled": case "fireNext": return true;
                 case "flashClass": return c.ClassName;

@@ -135,8 +135,8 @@ Public Class Workbooks
     Default Public ReadOnly Property Item(ByVal Index As Object) As Workbook
         Get
             For Each addIn As AddIn In addIns
-                Dim kind = Path.GetExtension(addIn.Name).ToUpperInvariant()
-                If addIn.Installed AndAlso (kind = ".XLA" OrElse kind = ".XLAM") AndAlso String.Equals(addIn.Name, CStr(Index), StringComparison.OrdinalIgnoreCase) Then
+                Dim extension = Path.GetExtension(addIn.Name).ToUpperInvariant()
+                If addIn.Installed AndAlso (extension = ".XLA" OrElse extension = ".XLAM") AndAlso String.Equals(addIn.Name, CStr(Index), StringComparison.OrdinalIgnoreCase) Then
                     Return New Workbook(addIn.Name)
                 End If
             Next
@@ -258,18 +258,18 @@ End Class
 
 Public Class Worksheet
 
-    Private ReadOnly book As List(Of Worksheet)
+    Private ReadOnly sheetList As List(Of Worksheet)
     Friend ReadOnly Rows As New List(Of List(Of String))
 
-    Friend Sub New(ByVal name As String, ByVal book As List(Of Worksheet))
+    Friend Sub New(ByVal name As String, ByVal sheetList As List(Of Worksheet))
         Me.Name = name
-        Me.book = book
+        Me.sheetList = sheetList
     End Sub
 
     Public ReadOnly Property Name As String
 
     Public Sub Delete()
-        book.Remove(Me)
+        sheetList.Remove(Me)
     End Sub
 
     Public ReadOnly Property Cells(ByVal RowIndex As Integer, ByVal ColumnIndex As Integer) As Range

@@ -39,8 +39,8 @@ Friend Module GeneratedSources
             form.g_ProjectLocationPath = folder
             form.g_CSWPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
             ' Without the compiler MakeDLL stops at a message box before writing any source.
-            Dim p As String = "", version As Integer
-            Assert.True(form.getVisualCPPPaths(p, p, p, p, p, p, p, p, p, p, p, version), "Visual C++ not found: run stubs/VisualCpp/setup-registry.sh")
+            Dim ignoredPath As String = "", ignoredVersion As Integer
+            Assert.True(form.getVisualCPPPaths(ignoredPath, ignoredPath, ignoredPath, ignoredPath, ignoredPath, ignoredPath, ignoredPath, ignoredPath, ignoredPath, ignoredPath, ignoredPath, ignoredVersion), "Visual C++ not found: run stubs/VisualCpp/setup-registry.sh")
             form.MakeDLL()
             form.Dispose()
             folders(key) = folder

@@ -27,8 +27,8 @@ Public Class LicenseFolderTests
             Assert.True(Directory.Exists(licensePath))
             Assert.True(form.IsDisposed)
             If Path.DirectorySeparatorChar = "/"c Then
-                Dim info = Process.Start(New ProcessStartInfo("stat", "-c %A """ & licensePath & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                Assert.Equal("drwxrwxrwx", info.StandardOutput.ReadToEnd().Trim())
+                Dim stat = Process.Start(New ProcessStartInfo("stat", "-c %A """ & licensePath & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Assert.Equal("drwxrwxrwx", stat.StandardOutput.ReadToEnd().Trim())
             End If
         Finally
             Environment.SetEnvironmentVariable("PATH", oldPath)
